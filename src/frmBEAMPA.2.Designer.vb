@@ -1,0 +1,57 @@
+Partial Class frmBEAMPA
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents grpMPA As System.Windows.Forms.GroupBox
+    Friend WithEvents lblType As System.Windows.Forms.Label
+    Friend WithEvents cmbTypeMPA As System.Windows.Forms.ComboBox
+    Friend WithEvents cmbTypeValuesMPA As System.Windows.Forms.ComboBox
+    Friend WithEvents lblTypeValues As System.Windows.Forms.Label
+    Friend WithEvents clrTypeValuesMPA As System.Windows.Forms.ColorDialog
+    Friend WithEvents btnApplyMPA As System.Windows.Forms.Button
+    Friend WithEvents mnuMain As System.Windows.Forms.MenuStrip
+    Friend WithEvents ToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents OpenToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ExitToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SaveToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RunToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents HelpToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents BEAMPAHelpToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents AboutToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents PrintToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tlbMain As System.Windows.Forms.ToolStrip
+    Friend WithEvents OpenToolStripButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents SaveToolStripButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents PrintToolStripButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents toolStripSeparator As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents SimulationToolStripButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents InputToolStripButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ParametersToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents InputToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents OutputToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents dgvValuesMPA As System.Windows.Forms.DataGridView
+    Friend WithEvents grpInputPar As System.Windows.Forms.GroupBox
+    Friend WithEvents btnMPAGrid As System.Windows.Forms.Button
+    Friend WithEvents btnEcoPar As System.Windows.Forms.Button
+    Friend WithEvents btnInterMatrix As System.Windows.Forms.Button
+    Friend WithEvents btnEffortGrid As System.Windows.Forms.Button
+    Friend WithEvents btnBioPar As System.Windows.Forms.Button
+    Friend WithEvents btnGeneral As System.Windows.Forms.Button
+    Friend WithEvents OutputToolStripButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btnRecreaEcoPar As System.Windows.Forms.Button
+    Friend WithEvents grpOutputPar As System.Windows.Forms.GroupBox
+    Friend WithEvents btnChart As System.Windows.Forms.Button
+    Friend WithEvents btnTable As System.Windows.Forms.Button
+    Friend WithEvents grpChart As System.Windows.Forms.GroupBox
+    Friend WithEvents chrtSeries As AxMSChart20Lib.AxMSChart
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents CheckBox2 As System.Windows.Forms.CheckBox
+    Friend WithEvents CheckBox1 As System.Windows.Forms.CheckBox
+    Friend WithEvents txtIniHorizon As System.Windows.Forms.TextBox
+    Friend WithEvents txtFiHorizon As System.Windows.Forms.TextBox
+    Friend WithEvents btnShowChart As System.Windows.Forms.Button
+End Class

@@ -1,0 +1,53 @@
+Partial Class frmBEAMPA
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents btnSeries As System.Windows.Forms.Button
+    Friend WithEvents grpEcoPar As System.Windows.Forms.GroupBox
+    Friend WithEvents dgvValuesEco As System.Windows.Forms.DataGridView
+    Friend WithEvents dgvEcoMatrix As System.Windows.Forms.DataGridView
+    Friend WithEvents btnApplyEcoPar As System.Windows.Forms.Button
+    Friend WithEvents InputToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents OutputToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ChartToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents TableToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents grpBioPar As System.Windows.Forms.GroupBox
+    Friend WithEvents dgvValuesBio As System.Windows.Forms.DataGridView
+    Friend WithEvents dgvIniConditionsBio As System.Windows.Forms.DataGridView
+    Friend WithEvents btnApplyBioPar As System.Windows.Forms.Button
+    Friend WithEvents cmbIniConditionsBio As System.Windows.Forms.ComboBox
+    Friend WithEvents btnChangeColor As System.Windows.Forms.Button
+    Friend WithEvents opfLoadInput As System.Windows.Forms.OpenFileDialog
+    Friend WithEvents SimulationToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents grpEffortGrid As System.Windows.Forms.GroupBox
+    Friend WithEvents dgvEffortGrid As System.Windows.Forms.DataGridView
+    Friend WithEvents cmbIniEffort As System.Windows.Forms.ComboBox
+    Friend WithEvents btnApplyIniEffort As System.Windows.Forms.Button
+    Friend WithEvents grpInterMatrix As System.Windows.Forms.GroupBox
+    Friend WithEvents cmbRowType As System.Windows.Forms.ComboBox
+    Friend WithEvents cmbColumnType As System.Windows.Forms.ComboBox
+    Friend WithEvents dgvInterMatrix As System.Windows.Forms.DataGridView
+    Friend WithEvents btnApplyInterMatrix As System.Windows.Forms.Button
+    Friend WithEvents grpRecreation As System.Windows.Forms.GroupBox
+    Friend WithEvents dgvProducersRecr As System.Windows.Forms.DataGridView
+    Friend WithEvents dgvConsumersRecr As System.Windows.Forms.DataGridView
+    Friend WithEvents lblProducersRecr As System.Windows.Forms.Label
+    Friend WithEvents lblConsumersRecr As System.Windows.Forms.Label
+    Friend WithEvents btnApplyRecrPar As System.Windows.Forms.Button
+    Friend WithEvents dgvInterRecreation As System.Windows.Forms.DataGridView
+    Friend WithEvents lblProduct As System.Windows.Forms.Label
+    Friend WithEvents lblProducerName As System.Windows.Forms.Label
+    Friend WithEvents btnBioEcoPar As System.Windows.Forms.Button
+    Friend WithEvents grpBioEcoPar As System.Windows.Forms.GroupBox
+    Friend WithEvents btnApplyBioEcoPar As System.Windows.Forms.Button
+    Friend WithEvents dgvBioEcoPar As System.Windows.Forms.DataGridView
+    Friend WithEvents lblParameter As System.Windows.Forms.Label
+    Friend WithEvents lblFleet As System.Windows.Forms.Label
+    Friend WithEvents lblStock As System.Windows.Forms.Label
+    Friend WithEvents dgvInterStockFleet As System.Windows.Forms.DataGridView
+    Friend WithEvents lblInterFleet As System.Windows.Forms.Label
+    Friend WithEvents lblInterStock As System.Windows.Forms.Label
+    Friend WithEvents grpTable As System.Windows.Forms.GroupBox
+    Friend WithEvents dgvTable As System.Windows.Forms.DataGridView
+    Friend WithEvents btnShow As System.Windows.Forms.Button
+    Friend WithEvents cmbTime As System.Windows.Forms.ComboBox
+End Class

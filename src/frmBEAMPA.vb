@@ -1,0 +1,134 @@
+Option Strict Off
+Option Explicit On
+Imports MSDATASRC
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Public Class frmBEAMPA
+    Inherits System.Windows.Forms.Form
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    Friend WithEvents lblMPAGen As System.Windows.Forms.Label
+    Friend WithEvents lblSimulationGen As System.Windows.Forms.Label
+    Friend WithEvents lblEcoGen As System.Windows.Forms.Label
+    Friend WithEvents lblEntities As System.Windows.Forms.Label
+    Friend WithEvents lblUnitGen As System.Windows.Forms.Label
+    Friend WithEvents lblEffort As System.Windows.Forms.Label
+    Friend WithEvents txtEffortUnit As System.Windows.Forms.TextBox
+    Friend WithEvents lblRow As System.Windows.Forms.Label
+    Friend WithEvents lblCol As System.Windows.Forms.Label
+    Friend WithEvents lblSummarize As System.Windows.Forms.Label
+    Friend WithEvents txtSummarize As System.Windows.Forms.TextBox
+    Friend WithEvents columnNameFleet As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents columnCommTax As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents columnFuel As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents columnIce As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents columnOtherDC As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents columnPart As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents columnNHDmax As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents columnNFDmax As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents columnCompCosts As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents columnMaintCosts As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents columnVarEff As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents columnCrewSize As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents columnCapital As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents columnC2 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents columnP2 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents lblMean As System.Windows.Forms.Label
+    Friend WithEvents txtMean As System.Windows.Forms.TextBox
+    Friend WithEvents columnActivityName As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents columnBeta As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents columnGamma As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents columnLambda As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents columnUserMaxNum As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents columny_t0 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents columnr_t0 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents columnpy_t0 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents AlgNineTypeCellsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AlgFiveTypeCellsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents txtPi As System.Windows.Forms.TextBox
+    Friend WithEvents lblPi As System.Windows.Forms.Label
+
+    Private mControlPanelDecSep As String
+
+    ''' <summary>
+    ''' Microsoft.VisualBasic.Collection indexes from 1, not 0, and compares string keys without
+    ''' regard to case. Adding a second item under a key that already exists throws.
+    ''' </summary>
+    Private mcolColorRegimeValues As Collection
+    Private mcolColorHabitatValues As Collection
+    Private mcolColorDepthValues As Collection
+    Private moMPAGrid As cMPAGrid
+    Private moBioParameters As cBioParameters
+    Private moEcoParameters As cEcoParameters
+    Private moInterMatrix As cInterMatrix
+    Private moRecreParameters As cRecreParameters
+    Private moBioEcoParameters As cBioEcoParameters
+    Private moGeneralParameters As cGeneralParameters
+
+    ''' <summary>
+    ''' These arrays stay Nothing until ReDim sizes them. Until then UBound or a For Each over them
+    ''' throws instead of seeing an empty range.
+    ''' </summary>
+    Private moBiologics() As cBiologic
+    Private moBioEcos() As cBioEco
+    Private moEconomics() As cEconomic
+
+    ' Field variables
+    Private mBeforeCellValue As String
+    Private mBeforeCellInter As String
+    Private mBeforeCellInterSF As String
+    Private mBeforeCellInterRec As String
+    ''' <summary>
+    ''' The same Collection rules apply here too: the first item is at index 1, and keys are
+    ''' compared without regard to case.
+    ''' </summary>
+    Private mcolColors As Collection
+
+    ''' <summary>
+    ''' These matrices are also Nothing until ReDim. Visual Basic bounds are inclusive, so ReDim
+    ''' m(2, 3) holds 3 × 4 = 12 cells, not 2 × 3 = 6.
+    ''' </summary>
+    Private mmatMPAValues(,) As Integer
+    Private mmatMPAQuality(,) As Double
+    Private mmatMPADepth(,) As Double
+    ''' <summary>
+    ''' The same Collection rules apply here: items start at index 1, and a repeated key throws on
+    ''' Add.
+    ''' </summary>
+    Private mcolB0 As Collection
+    Private mcolW0 As Collection
+    Private mcolR0 As Collection
+    Private mcolInterStockFleet As Collection
+    Private mcolInterRecreation As Collection
+    Private mcolPrice As Collection
+    Private mcolEffort As Collection
+    ''' <summary>
+    ''' Both dimensions start at 0 until assigned, so a loop such as For i = 1 To mnRow runs no
+    ''' times before then.
+    ''' </summary>
+    Private mnRow As Integer
+    Private mnCol As Integer
+    ''' <summary>
+    ''' Every one of these flags starts False when the form is created.
+    ''' </summary>
+    Private mNewMPAGrid As Boolean
+    Private mNewBioPar As Boolean
+    Private mNewEcoPar As Boolean
+    Private mNewBioEcoPar As Boolean
+    Private mNewInterMatrix As Boolean
+    Private mNewRecrePar As Boolean
+    Private mNewGenPar As Boolean
+    ' Array of biological series collections for an specified horizon
+    Private mvecBioSeries() As Collection
+    ' Array of economic series collections for an specified horizon
+    Private mvecEcoSeries() As Collection
+    'Array of biological - economic integration series
+    Private mvecBioEcoSeries() As Collection
+
+    ''' <summary>
+    ''' This starts at 0 until it is assigned.
+    ''' </summary>
+    Private mPi As Double
+
+End Class
