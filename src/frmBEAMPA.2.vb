@@ -12,7 +12,7 @@ Partial Public Class frmBEAMPA
 #Region "methods"
 
 #Region "Loading"
-    Private Sub frmBEAMPA_Load(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub frmBEAMPA_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         ' At start only the MPA and input panels are shown. The output, chart and parameter panels
         ' stay hidden.

@@ -222,6 +222,8 @@ Partial Class frmBEAMPA
         dtTypeMPA.Columns.Add("value", GetType(Int16))
 
         'INIZIALIZZAZIONE COMBO TIPO AREA MPA (DEVE ESSERE IL PRIMO)
+        ' Filling the bound list moves the selection; the handler waits until the list is loaded.
+        RemoveHandler cmbTypeMPA.SelectedIndexChanged, AddressOf cmbTypeMPA_SelectedIndexChanged
         cmbTypeMPA.Items.Clear()
         ' Both combos are bound to the same DataTable, so rows added once appear in both lists,
         ' and under the form's binding context they share one position, so changing the selection
@@ -256,6 +258,7 @@ Partial Class frmBEAMPA
 
         'CARICAMENTO COMBO TIPO AREA MPA RIGHE
         cmbRowType.Text = [Enum].GetName(Me.typeMPA.GetType, Me.typeMPA.REGIME)
+        AddHandler cmbTypeMPA.SelectedIndexChanged, AddressOf cmbTypeMPA_SelectedIndexChanged
 
         'DEFINIZIONE TIPO COLONNA GRID VALORI
         Dim dtColumnType As New DataTable

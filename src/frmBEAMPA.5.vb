@@ -190,7 +190,7 @@ Partial Public Class frmBEAMPA
 
                     Next
 
-                Case typeMPA.QUALITY
+                Case typeMPA.HABITAT
 
                     cmbTypeMPA.Text = [GetName](auxMPATypeValues.GetType(), moMPAGrid.fMPAType)
 

@@ -38,7 +38,7 @@ Partial Public Class frmBEAMPA
 
         Select Case moInterMatrix.fcolumnType
             'Inside fleet
-            Case entities.FLEET
+            Case entities.FLEETS
                 Me.dgvInterMatrix.ColumnCount = lR 'Como son conjuntos exogénos se utiliza el número que aparece en la parametrización
                 For ln = 1 To lR
                     Me.dgvInterMatrix.Columns(ln - 1).HeaderText = CStr(moEcoParameters.fNameFleet(ln.ToString))

@@ -19,7 +19,7 @@ Partial Public Class frmBEAMPA
 #End Region
 #Region "Common in all tabs"
     'Resize grids cols and rows width according with tab control width
-    Private Sub frmBEAMPA_SizeChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub frmBEAMPA_SizeChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.SizeChanged
         Dim i As Integer
         Dim j As Integer
 

@@ -131,4 +131,12 @@ Partial Public Class frmBEAMPA
     ''' </summary>
     Private mPi As Double
 
+    ' Named like their enumerations, so that Me.typeMPA.GetType and the like give the enum type.
+    Private typeMPA As typeMPA
+    Private entities As entities
+    Private outputData As outputData
+    Private regimeValues As regimeValues
+    Private habitatValues As habitatValues
+    Private depthValues As depthValues
+
 End Class

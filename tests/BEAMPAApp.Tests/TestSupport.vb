@@ -1,0 +1,72 @@
+Imports System.Reflection
+Imports System.Windows.Forms
+
+' The form tests share one display and one thread at a time.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+''' <summary>
+''' Helpers of the tests: the data files, the decimal comma that frmBEAMPA_Load sets, private
+''' members of the form, and the program's own message boxes and dialogs answered as a user would.
+''' </summary>
+Friend Module TestSupport
+
+    Friend Function DataFile(ByVal name As String) As String
+        Return IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "data", name)
+    End Function
+
+    ''' <summary>The separators that frmBEAMPA_Load gives the thread.</summary>
+    Friend Sub UseDecimalComma()
+        Dim culture As New Globalization.CultureInfo(Globalization.CultureInfo.CurrentCulture.Name, False)
+        culture.NumberFormat.NumberDecimalSeparator = ","
+        culture.NumberFormat.NumberGroupSeparator = "."
+        Threading.Thread.CurrentThread.CurrentCulture = culture
+    End Sub
+
+    ''' <summary>Reads a key=value input file as the program's loader splits it.</summary>
+    Friend Function ReadKeys(ByVal file As String) As Dictionary(Of String, String)
+        Dim keys As New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase)
+        For Each line As String In IO.File.ReadAllLines(file)
+            Dim position As Integer = line.IndexOf("="c)
+            If position >= 0 Then keys.Add(line.Substring(0, position), line.Substring(position + 1))
+        Next
+        Return keys
+    End Function
+
+    Friend Function GetMember(ByVal target As Object, ByVal name As String) As Object
+        Return target.GetType().GetField(name, BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(target)
+    End Function
+
+    Friend Function CallMember(ByVal target As Object, ByVal name As String, ParamArray args() As Object) As Object
+        Return target.GetType().GetMethod(name, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(target, args)
+    End Function
+
+    ''' <summary>Opens the main window as the program does: its Load handler runs fNew.</summary>
+    Friend Function OpenMainForm() As frmBEAMPA
+        Dim form As New frmBEAMPA
+        form.Show()
+        Application.DoEvents()
+        Return form
+    End Function
+
+    ''' <summary>
+    ''' Runs action; each modal window it opens is answered with answer and its text kept, so that
+    ''' no test waits on a dialog. A file dialog is answered with the file name set on it before.
+    ''' </summary>
+    Friend Function Answering(ByVal answer As DialogResult, ByVal action As Action) As List(Of String)
+        Dim texts As New List(Of String)
+        Using timer As New Timer With {.Interval = 100}
+            AddHandler timer.Tick, Sub()
+                                       For Each open As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                                           If Not open.Modal Then Continue For
+                                           Dim field As FieldInfo = open.GetType().GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic)
+                                           texts.Add(If(field Is Nothing, open.Text, CStr(field.GetValue(open))))
+                                           open.DialogResult = answer
+                                       Next
+                                   End Sub
+            timer.Start()
+            action()
+        End Using
+        Return texts
+    End Function
+
+End Module
