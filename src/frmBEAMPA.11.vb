@@ -132,7 +132,6 @@ Partial Public Class frmBEAMPA
         Dim drRows As DataRow, pdtTable As New DataTable
         pdtTable.Columns.Add("text", Type.GetType("System.String"))
         pdtTable.Columns.Add("value", Type.GetType("System.Int16"))
-        cmbIniConditionsBio.DataSource = pdtTable
         cmbIniConditionsBio.DisplayMember = "text"
         cmbIniConditionsBio.ValueMember = "value"
         Dim sName As String
@@ -145,6 +144,8 @@ Partial Public Class frmBEAMPA
             drRows = pdtTable.NewRow : drRows("text") = sName & " " & STOCK_R0 & " " & R_UNITS : drRows("value") = i : pdtTable.Rows.Add(drRows)
             drRows = pdtTable.NewRow : drRows("text") = sName & " " & STOCK_W0 & " " & W_UNITS : drRows("value") = i : pdtTable.Rows.Add(drRows)
         Next
+        ' Bound once filled, so that the first row is selected.
+        cmbIniConditionsBio.DataSource = pdtTable
     End Sub
 
     '-------------------------------------------------------------------

@@ -96,9 +96,6 @@ Partial Public Class frmBEAMPA
         ' matching the fleet keys built in fCreateEcoParameters.
         dtDatos.Columns.Add("value", Type.GetType("System.Int16"))
 
-        ' Bound before the rows are added. The combo follows rows added to the bound DataTable, so
-        ' it fills as the loop runs.
-        cmbIniEffort.DataSource = dtDatos
         cmbIniEffort.DisplayMember = "text"
         cmbIniEffort.ValueMember = "value"
 
@@ -108,6 +105,8 @@ Partial Public Class frmBEAMPA
             nwrFila.Item("value") = nCont
             dtDatos.Rows.Add(nwrFila)
         Next
+        ' Bound once filled, so that the first fleet is selected.
+        cmbIniEffort.DataSource = dtDatos
 
         'Disabling the button
         btnApplyFleets.Enabled = False

@@ -155,9 +155,6 @@ Partial Class frmBEAMPA
         dtVal.Columns.Add("text", GetType(String))
         dtVal.Columns.Add("value", GetType(Int16))
 
-        ' The table is bound while still empty and filled afterwards; the combo picks up each
-        ' added row through the binding.
-        cmbTypeOfData.DataSource = dtVal
         cmbTypeOfData.DisplayMember = "text"
         cmbTypeOfData.ValueMember = "value"
 
@@ -171,6 +168,8 @@ Partial Class frmBEAMPA
             drValue("value") = index
             dtVal.Rows.Add(drValue)
         Next enumVal
+        ' Bound once filled, so that the first type is selected.
+        cmbTypeOfData.DataSource = dtVal
 
         'PASSAGGIO DEI CONTENUTI DELLE TABELLE AGLI APPUNTI
         dgvTable.ClipboardCopyMode = DataGridViewClipboardCopyMode.EnableAlwaysIncludeHeaderText

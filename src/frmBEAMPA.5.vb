@@ -351,9 +351,6 @@ Partial Public Class frmBEAMPA
             dttIniEffort.Columns.Add("value", System.Type.GetType("System.Int16"))
 
 
-            ' The table is bound before any rows are added. Rows added later appear in the combo
-            ' through the binding.
-            cmbIniEffort.DataSource = dttIniEffort
             cmbIniEffort.DisplayMember = "text"
             cmbIniEffort.ValueMember = "value"
 
@@ -368,6 +365,8 @@ Partial Public Class frmBEAMPA
 
                 dttIniEffort.Rows.Add(rowCmbNew)
             Next
+            ' Bound once filled, so that the first fleet is selected.
+            cmbIniEffort.DataSource = dttIniEffort
 
             If Not IsNothing(mcolEffort) Then
                 mcolEffort.Clear()

@@ -117,6 +117,8 @@ Partial Public Class frmBEAMPA
                 End If
             Next lm
         Next ln
+        ' Sizes the columns to the fleet names set above.
+        Me.dgvInterStockFleet.AutoResizeColumns()
 
         lnActivity = moRecreParameters.fIdActivity.Count
         ' Rows are created only while the grid is empty, so a later call keeps the existing row
@@ -137,6 +139,7 @@ Partial Public Class frmBEAMPA
                 End If
             Next lm
         Next ln
+        Me.dgvInterRecreation.AutoResizeColumns()
     End Sub
 
     ''' <summary>

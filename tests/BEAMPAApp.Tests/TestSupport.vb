@@ -32,8 +32,11 @@ Friend Module TestSupport
         Return keys
     End Function
 
+    ''' <summary>A private field, or the property that stands for a WithEvents field.</summary>
     Friend Function GetMember(ByVal target As Object, ByVal name As String) As Object
-        Return target.GetType().GetField(name, BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(target)
+        Dim field As FieldInfo = target.GetType().GetField(name, BindingFlags.Instance Or BindingFlags.NonPublic)
+        If field Is Nothing Then Return target.GetType().GetProperty(name, BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(target)
+        Return field.GetValue(target)
     End Function
 
     Friend Function CallMember(ByVal target As Object, ByVal name As String, ParamArray args() As Object) As Object
@@ -49,8 +52,9 @@ Friend Module TestSupport
     End Function
 
     ''' <summary>
-    ''' Runs action; each modal window it opens is answered with answer and its text kept, so that
-    ''' no test waits on a dialog. A file dialog is answered with the file name set on it before.
+    ''' Runs action; each modal window it opens is answered with answer, and the text of each
+    ''' message box kept, so that no test waits on a dialog. A file dialog answered OK gives the
+    ''' file name set on it before.
     ''' </summary>
     Friend Function Answering(ByVal answer As DialogResult, ByVal action As Action) As List(Of String)
         Dim texts As New List(Of String)
@@ -59,7 +63,7 @@ Friend Module TestSupport
                                        For Each open As Form In Application.OpenForms.Cast(Of Form)().ToList()
                                            If Not open.Modal Then Continue For
                                            Dim field As FieldInfo = open.GetType().GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic)
-                                           texts.Add(If(field Is Nothing, open.Text, CStr(field.GetValue(open))))
+                                           If field IsNot Nothing Then texts.Add(CStr(field.GetValue(open)))
                                            open.DialogResult = answer
                                        Next
                                    End Sub
