@@ -68,4 +68,56 @@ Public Class FormTests
         Assert.Equal({"Empty file."}, OpenFile(empty))
     End Sub
 
+    ''' <summary>Opens the example and runs the simulation from the menu item or toolbar button.</summary>
+    Private Function OpenAndRun(ByVal run As ToolStripItem) As List(Of String)
+        OpenFile(DataFile("small-model.txt"))
+        Return Answering(DialogResult.OK, Sub() run.PerformClick())
+    End Function
+
+    Private Function TotalBiomass(ByVal stock As Integer, ByVal year As Integer) As Double
+        Return fAddMatrix(CType(GetMember(mForm, "moBiologics"), cBiologic())(year).foStocks(stock).fB)
+    End Function
+
+    <Fact>
+    Public Sub RunningTheSimulationWithEachScheme()
+        Assert.Equal({"The simulation has ended."}, OpenAndRun(mForm.SimulationToolStripButton))
+        Assert.Equal("The simulation has ended.", mForm.stlInformation.Text)
+        Assert.False(mForm.RunToolStripMenuItem.Enabled)
+        Dim nine As Double = TotalBiomass(0, 3)
+        Assert.Equal(670.0, TotalBiomass(0, 0))
+
+        Assert.Equal({"The simulation has ended."}, OpenAndRun(mForm.AlgFiveTypeCellsToolStripMenuItem))
+        Assert.NotEqual(nine, TotalBiomass(0, 3))
+        OpenAndRun(mForm.AlgNineTypeCellsToolStripMenuItem)
+        Assert.Equal(nine, TotalBiomass(0, 3))
+    End Sub
+
+    <Fact>
+    Public Sub TableShowsTheChosenDataAndYear()
+        OpenAndRun(mForm.SimulationToolStripButton)
+        Dim oEconomics() As cEconomic = CType(GetMember(mForm, "moEconomics"), cEconomic())
+        mForm.OutputToolStripMenuItem.PerformClick()
+        Assert.True(mForm.grpTable.Visible)
+        mForm.cmbTypeOfData.SelectedValue = CShort(outputData.COMMERCIAL_FISHING)
+        mForm.cmbTime.Text = "2"
+        mForm.btnShow.PerformClick()
+        ' Four blocks of 3 rows a fleet: effort, cost, revenue, profit.
+        Assert.Equal(24, mForm.dgvTable.RowCount)
+        Assert.Equal("Trawlers Effort", mForm.dgvTable.Rows(0).HeaderCell.Value)
+        Assert.Equal(Format(oEconomics(2).fFleets(0).fE(2, 1), "#0.####"), mForm.dgvTable.Rows(2).Cells(1).Value)
+        Assert.Equal(Format(oEconomics(2).fFleets(1).fPro(2, 2), "#0.##"), mForm.dgvTable.Rows(12 + 9 + 2).Cells(2).Value)
+
+        mForm.cmbTypeOfData.SelectedValue = CShort(outputData.RECREATION)
+        mForm.btnShow.PerformClick()
+        Assert.Equal("Diving", mForm.dgvTable.Rows(1).HeaderCell.Value)
+        Assert.Equal("Dive centre", mForm.dgvTable.Rows(3).HeaderCell.Value)
+
+        ' Copy takes the selected cells, and says so when none is selected.
+        mForm.dgvTable.ClearSelection()
+        Assert.Equal({"No data in table"}, Answering(DialogResult.OK, Sub() mForm.btnCopy.PerformClick()))
+        mForm.dgvTable.Rows(3).Cells(0).Selected = True
+        Assert.Empty(Answering(DialogResult.OK, Sub() mForm.btnCopy.PerformClick()))
+        Assert.Contains(CStr(mForm.dgvTable.Rows(3).Cells(0).Value), Clipboard.GetText())
+    End Sub
+
 End Class
