@@ -120,4 +120,84 @@ Public Class FormTests
         Assert.Contains(CStr(mForm.dgvTable.Rows(3).Cells(0).Value), Clipboard.GetText())
     End Sub
 
+    <Fact>
+    Public Sub ChartDrawsTheChosenSeriesAsTheGridShowsThem()
+        OpenAndRun(mForm.SimulationToolStripButton)
+        mForm.OutputToolStripButton.PerformClick()
+        ' After a run the chart holds the biomass of the first stock, as the grid does.
+        Assert.Equal(1, mForm.chrtSeries.ColumnCount)
+        Assert.Equal(6, mForm.chrtSeries.RowCount)
+        Assert.Equal("B for Hake (TOTAL)", mForm.dgvChart.Rows(0).HeaderCell.Value)
+
+        ' Series... : a user picks two series in the dialog and clicks OK.
+        Using chooser As New Timer With {.Interval = 100}
+            AddHandler chooser.Tick, Sub()
+                                         Dim dialog As frmSeries = Application.OpenForms.OfType(Of frmSeries)().FirstOrDefault()
+                                         If dialog Is Nothing OrElse Not dialog.Visible Then Return
+                                         chooser.Stop()
+                                         Dim row As Integer = dialog.dgvEcoSeries.Rows.Add()
+                                         dialog.dgvEcoSeries(0, row).Value = modDeclare.Pro
+                                         dialog.dgvEcoSeries(1, row).Value = "Artisanal" : dialog.dgvEcoSeries(1, row).Tag = 2
+                                         dialog.dgvEcoSeries(2, row).Value = "OPEN_ACCESS"
+                                         row = dialog.dgvBioEcoSeries.Rows.Add()
+                                         dialog.dgvBioEcoSeries(0, row).Value = modDeclare.F
+                                         dialog.dgvBioEcoSeries(1, row).Value = "Hake" : dialog.dgvBioEcoSeries(1, row).Tag = 1
+                                         dialog.dgvBioEcoSeries(2, row).Value = "Trawlers" : dialog.dgvBioEcoSeries(2, row).Tag = 1
+                                         dialog.dgvBioEcoSeries(3, row).Value = AREA_TOTAL
+                                         dialog.btnOK.PerformClick()
+                                     End Sub
+            chooser.Start()
+            Assert.Empty(Answering(DialogResult.Cancel, Sub() mForm.btnSeries.PerformClick()))
+        End Using
+
+        Assert.Equal(2, mForm.chrtSeries.ColumnCount)
+        Assert.Equal("Profit for Artisanal (OPEN_ACCESS)", mForm.dgvChart.Rows(0).HeaderCell.Value)
+        Assert.Equal("F for Hake-Trawlers (TOTAL) (* 1000)", mForm.dgvChart.Rows(1).HeaderCell.Value)
+        For column As Integer = 1 To 2
+            mForm.chrtSeries.Column = column
+            Assert.Equal(CStr(mForm.dgvChart.Rows(column - 1).HeaderCell.Value), mForm.chrtSeries.ColumnLabel)
+            For year As Integer = 0 To 5
+                mForm.chrtSeries.Row = year + 1
+                Assert.Equal(CInt(CDbl(mForm.dgvChart.Rows(column - 1).Cells(year).Value)), mForm.chrtSeries.Data)
+            Next
+        Next
+        ' Profit in the open-access cells of the Artisanal fleet, year 1.
+        Dim oEconomics() As cEconomic = CType(GetMember(mForm, "moEconomics"), cEconomic())
+        Dim oMPAGrid As cMPAGrid = CType(GetMember(mForm, "moMPAGrid"), cMPAGrid)
+        Assert.Equal(Format(fAddMatrixForCalculableValue(oEconomics(1).fFleets(1).fPro, oMPAGrid.fMPAValues, regimeValues.OPEN_ACCESS), "#0.####"), _
+                     mForm.dgvChart.Rows(0).Cells(1).Value)
+
+        ' Show chart draws the same series again.
+        mForm.chrtSeries.RowCount = 0
+        mForm.btnShowChart.PerformClick()
+        Assert.Equal(6, mForm.chrtSeries.RowCount)
+    End Sub
+
+    <Fact>
+    Public Sub ClearAsksFirstAndExitCloses()
+        OpenFile(DataFile("small-model.txt"))
+        Assert.Equal({"This action clean input and output data."}, Answering(DialogResult.Cancel, Sub() mForm.ClearToolStripMenuItem.PerformClick()))
+        Assert.Equal("3", mForm.txtRowDim.Text)
+        Assert.True(mForm.SimulationToolStripButton.Enabled)
+
+        Answering(DialogResult.OK, Sub() mForm.ClearToolStripMenuItem.PerformClick())
+        Assert.Equal("", mForm.txtRowDim.Text)
+        Assert.Equal(0, mForm.dgvValuesMPA.RowCount)
+        Assert.Equal(0, mForm.dgvValuesBio.RowCount)
+        Assert.False(mForm.SimulationToolStripButton.Enabled)
+        Assert.False(mForm.btnBioPar.Enabled)
+
+        mForm.ExitToolStripMenuItem.PerformClick()
+        Assert.True(mForm.IsDisposed)
+    End Sub
+
+    <Fact>
+    Public Sub HelpStartsTheReaderWithTheShippedDocument()
+        Dim folder As String = My.Application.Info.DirectoryPath
+        Assert.Equal("%PDF-", IO.File.ReadAllText(IO.Path.Combine(folder, PDF_FILE)).Substring(0, 5))
+        Dim stubs As String = IO.Path.GetFullPath(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "../../../../../stubs"))
+        Environment.SetEnvironmentVariable("PATH", stubs & IO.Path.PathSeparator & Environment.GetEnvironmentVariable("PATH"))
+        mForm.BEAMPAHelpToolStripMenuItem.PerformClick()
+    End Sub
+
 End Class
