@@ -64,7 +64,8 @@ Public Class FormTests
         Assert.True(mForm.SimulationToolStripButton.Enabled)
         Assert.True(mForm.btnBioPar.Enabled)
 
-        Dim empty As String = IO.Path.GetTempFileName()
+        Dim empty As String = NewFile("empty.txt")
+        IO.File.WriteAllText(empty, "")
         Assert.Equal({"Empty file."}, OpenFile(empty))
     End Sub
 
@@ -198,6 +199,16 @@ Public Class FormTests
         Dim stubs As String = IO.Path.GetFullPath(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "../../../../../stubs"))
         Environment.SetEnvironmentVariable("PATH", stubs & IO.Path.PathSeparator & Environment.GetEnvironmentVariable("PATH"))
         mForm.BEAMPAHelpToolStripMenuItem.PerformClick()
+    End Sub
+
+    <Fact>
+    Public Sub SavingFromTheScreenWritesTheOpenedData()
+        OpenFile(DataFile("small-model.txt"))
+        Dim saved As String = NewFile("saved.txt")
+        mForm.svfSaveInput.FileName = saved
+        Assert.Empty(Answering(DialogResult.OK, Sub() mForm.SaveToolStripButton.PerformClick()))
+        Dim expected As Dictionary(Of String, String) = ReadKeys(DataFile("small-model.txt"))
+        Assert.Equal(expected.OrderBy(Function(p) p.Key), ReadKeys(saved).OrderBy(Function(p) p.Key))
     End Sub
 
 End Class

@@ -14,6 +14,13 @@ Friend Module TestSupport
         Return IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "data", name)
     End Function
 
+    ''' <summary>A path in a new empty folder (a file dialog on a folder of images may hang Mono).</summary>
+    Friend Function NewFile(ByVal name As String) As String
+        Dim folder As String = IO.Path.Combine(IO.Path.GetTempPath(), IO.Path.GetRandomFileName())
+        IO.Directory.CreateDirectory(folder)
+        Return IO.Path.Combine(folder, name)
+    End Function
+
     ''' <summary>The separators that frmBEAMPA_Load gives the thread.</summary>
     Friend Sub UseDecimalComma()
         Dim culture As New Globalization.CultureInfo(Globalization.CultureInfo.CurrentCulture.Name, False)
@@ -53,8 +60,8 @@ Friend Module TestSupport
 
     ''' <summary>
     ''' Runs action; each modal window it opens is answered with answer, and the text of each
-    ''' message box kept, so that no test waits on a dialog. A file dialog answered OK gives the
-    ''' file name set on it before.
+    ''' message box kept, so that no test waits on a dialog. A file dialog answered OK takes the
+    ''' file name set on it before, as its accept button does.
     ''' </summary>
     Friend Function Answering(ByVal answer As DialogResult, ByVal action As Action) As List(Of String)
         Dim texts As New List(Of String)
@@ -64,7 +71,11 @@ Friend Module TestSupport
                                            If Not open.Modal Then Continue For
                                            Dim field As FieldInfo = open.GetType().GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic)
                                            If field IsNot Nothing Then texts.Add(CStr(field.GetValue(open)))
-                                           open.DialogResult = answer
+                                           If field Is Nothing AndAlso answer = DialogResult.OK AndAlso open.AcceptButton IsNot Nothing Then
+                                               open.AcceptButton.PerformClick()
+                                           Else
+                                               open.DialogResult = answer
+                                           End If
                                        Next
                                    End Sub
             timer.Start()
