@@ -342,8 +342,7 @@ Partial Public Class frmBEAMPA
 
         For idRow = 0 To mnRow - 1
             For idCol = 0 To mnCol - 1
-                ' An untouched cell (Nothing) gives 0. The empty string the grid validator writes
-                ' back makes CDbl raise an error, so every edited cell must hold a number.
+                ' An untouched or cleared cell (Nothing) gives 0.
                 dblEffort(idRow, idCol) = CDbl(dgvEffortGrid.Rows(idRow).Cells(idCol).Value)
             Next
         Next
@@ -445,9 +444,9 @@ Partial Public Class frmBEAMPA
     Private Sub dgvEffortGrid_CellValueChanged(ByVal sender As Object, ByVal e As DataGridViewCellEventArgs) Handles dgvEffortGrid.CellValueChanged
         If e.ColumnIndex = -1 Or e.RowIndex = -1 Then Exit Sub
         If IsNothing(dgvEffortGrid.Item(e.ColumnIndex, e.RowIndex).Value) Then Exit Sub
-        ' Whitespace-only entries are made a true empty string.
+        ' Whitespace-only entries are cleared.
         If Trim(dgvEffortGrid.Item(e.ColumnIndex, e.RowIndex).Value).Equals("") Then
-            dgvEffortGrid.Item(e.ColumnIndex, e.RowIndex).Value = ""
+            dgvEffortGrid.Item(e.ColumnIndex, e.RowIndex).Value = Nothing
             Exit Sub
         Else
             If Not IsNumeric(dgvEffortGrid.Item(e.ColumnIndex, e.RowIndex).Value) Then
@@ -469,7 +468,7 @@ Partial Public Class frmBEAMPA
         btnApplyBioEcoPar.Enabled = True
         If IsNothing(dgvBioEcoPar.Item(e.ColumnIndex, e.RowIndex).Value) Then Exit Sub
         If Trim(dgvBioEcoPar.Item(e.ColumnIndex, e.RowIndex).Value).Equals("") Then
-            dgvBioEcoPar.Item(e.ColumnIndex, e.RowIndex).Value = ""
+            dgvBioEcoPar.Item(e.ColumnIndex, e.RowIndex).Value = Nothing
             Exit Sub
         Else
             If Not IsNumeric(dgvBioEcoPar.Item(e.ColumnIndex, e.RowIndex).Value) Then

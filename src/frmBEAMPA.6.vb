@@ -22,7 +22,7 @@ Partial Public Class frmBEAMPA
         If IsNothing(dgvValuesMPA(e.ColumnIndex, e.RowIndex).Value) Then Exit Sub
 
         If Trim(dgvValuesMPA(e.ColumnIndex, e.RowIndex).Value).Equals("") Then
-            dgvValuesMPA(e.ColumnIndex, e.RowIndex).Value = ""
+            dgvValuesMPA(e.ColumnIndex, e.RowIndex).Value = Nothing
         Else
             If Not IsNumeric(dgvValuesMPA(e.ColumnIndex, e.RowIndex).Value) Then
                 MessageBox.Show("The cell value must be a number.", "BEAMPA")
@@ -109,7 +109,8 @@ Partial Public Class frmBEAMPA
                     End Select
                 Else
                     'qtype
-                    If Not IsNothing(mmatMPAValues) AndAlso mmatMPAValues(e.RowIndex, e.ColumnIndex) = regimeValues.LAND Then
+                    If Not IsNothing(mmatMPAValues) AndAlso mmatMPAValues(e.RowIndex, e.ColumnIndex) = regimeValues.LAND _
+                        AndAlso dgvValuesMPA(e.ColumnIndex, e.RowIndex).Value <> regimeValues.LAND Then
                         ' On non-regime grids, a cell stored as LAND is forced back to the LAND
                         ' value, so land cannot be edited away from this view.
                         dgvValuesMPA(e.ColumnIndex, e.RowIndex).Value = CInt(regimeValues.LAND)
@@ -132,7 +133,7 @@ Partial Public Class frmBEAMPA
         If IsNothing(dgvValuesBio(e.ColumnIndex, e.RowIndex).Value) Then Exit Sub
 
         If Trim(dgvValuesBio(e.ColumnIndex, e.RowIndex).Value).Equals("") Then
-            dgvValuesBio(e.ColumnIndex, e.RowIndex).Value = ""
+            dgvValuesBio(e.ColumnIndex, e.RowIndex).Value = Nothing
 
         Else
             Select Case e.ColumnIndex
@@ -158,7 +159,7 @@ Partial Public Class frmBEAMPA
         If IsNothing(dgvConsumersRecr(e.ColumnIndex, e.RowIndex).Value) Then Exit Sub
 
         If Trim(dgvConsumersRecr(e.ColumnIndex, e.RowIndex).Value).Equals("") Then
-            dgvConsumersRecr(e.ColumnIndex, e.RowIndex).Value = ""
+            dgvConsumersRecr(e.ColumnIndex, e.RowIndex).Value = Nothing
 
         Else
             Select Case e.ColumnIndex
@@ -183,7 +184,7 @@ Partial Public Class frmBEAMPA
         If IsNothing(dgvProducersRecr(e.ColumnIndex, e.RowIndex).Value) Then Exit Sub
 
         If Trim(dgvProducersRecr(e.ColumnIndex, e.RowIndex).Value).Equals("") Then
-            dgvProducersRecr(e.ColumnIndex, e.RowIndex).Value = ""
+            dgvProducersRecr(e.ColumnIndex, e.RowIndex).Value = Nothing
 
         Else
             Select Case e.ColumnIndex
@@ -218,7 +219,7 @@ Partial Public Class frmBEAMPA
         If IsNothing(dgvIniConditionsBio(e.ColumnIndex, e.RowIndex).Value) Then Exit Sub
 
         If Trim(dgvIniConditionsBio(e.ColumnIndex, e.RowIndex).Value).Equals("") Then
-            dgvIniConditionsBio(e.ColumnIndex, e.RowIndex).Value = ""
+            dgvIniConditionsBio(e.ColumnIndex, e.RowIndex).Value = Nothing
             ' An empty entry is kept blank and not checked as a number.
             Exit Sub
         Else
@@ -409,7 +410,7 @@ Partial Public Class frmBEAMPA
         If IsNothing(dgvValuesEco(e.ColumnIndex, e.RowIndex).Value) Then Exit Sub
 
         If Trim(dgvValuesEco(e.ColumnIndex, e.RowIndex).Value).Equals("") Then
-            dgvValuesEco(e.ColumnIndex, e.RowIndex).Value = ""
+            dgvValuesEco(e.ColumnIndex, e.RowIndex).Value = Nothing
         Else
             Select Case e.ColumnIndex
                 Case 0
@@ -436,7 +437,7 @@ Partial Public Class frmBEAMPA
         btnApplyEcoPar.Enabled = True
 
         If Trim(dgvEcoMatrix(e.ColumnIndex, e.RowIndex).Value).Equals("") Then
-            dgvEcoMatrix(e.ColumnIndex, e.RowIndex).Value = ""
+            dgvEcoMatrix(e.ColumnIndex, e.RowIndex).Value = Nothing
         Else
             If Not IsNumeric(dgvEcoMatrix(e.ColumnIndex, e.RowIndex).Value) Then
                 MessageBox.Show("The cell value must be a number.", "BEAMPA")

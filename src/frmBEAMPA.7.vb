@@ -180,7 +180,7 @@ Partial Public Class frmBEAMPA
 
     Private Sub dgvInterStockFleet_CellBeginEdit(sender As Object, e As System.Windows.Forms.DataGridViewCellCancelEventArgs) Handles dgvInterStockFleet.CellBeginEdit
         ' Saved so that an entry other than 1 or 0 can be undone.
-        mBeforeCellInterSF = CStr(Me.dgvInterStockFleet.Rows(e.RowIndex).Cells(e.ColumnIndex).Value)
+        mBeforeCellInterSF = Me.dgvInterStockFleet.Rows(e.RowIndex).Cells(e.ColumnIndex).Value
         ' Any edit in either interaction grid enables applying the changes.
         Me.btnApplyInterMatrix.Enabled = True
     End Sub
@@ -211,12 +211,13 @@ Partial Public Class frmBEAMPA
     End Sub
 
     Private Sub dgvInterRecreation_CellBeginEdit(sender As Object, e As System.Windows.Forms.DataGridViewCellCancelEventArgs) Handles dgvInterRecreation.CellBeginEdit
-        mBeforeCellInterRec = CStr(Me.dgvInterRecreation.Rows(e.RowIndex).Cells(e.ColumnIndex).Value)
+        mBeforeCellInterRec = Me.dgvInterRecreation.Rows(e.RowIndex).Cells(e.ColumnIndex).Value
         Me.btnApplyInterMatrix.Enabled = True
     End Sub
 
     Private Sub dgvInterRecreation_CellValueChanged(sender As Object, e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgvInterRecreation.CellValueChanged
         If e.ColumnIndex = -1 Or e.RowIndex = -1 Then Exit Sub
+        If IsNothing(Me.dgvInterRecreation.Rows(e.RowIndex).Cells(e.ColumnIndex).Value) Then Exit Sub
         ' A valid entry is kept. Anything else is replaced by the text held when editing began.
         If Me.dgvInterRecreation.Rows(e.RowIndex).Cells(e.ColumnIndex).Value = CStr(0) Or Me.dgvInterRecreation.Rows(e.RowIndex).Cells(e.ColumnIndex).Value = CStr(1) Then Exit Sub
         Me.dgvInterRecreation.Rows(e.RowIndex).Cells(e.ColumnIndex).Value = mBeforeCellInterRec

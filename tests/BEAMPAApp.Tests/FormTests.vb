@@ -211,4 +211,97 @@ Public Class FormTests
         Assert.Equal(expected.OrderBy(Function(p) p.Key), ReadKeys(saved).OrderBy(Function(p) p.Key))
     End Sub
 
+    <Fact>
+    Public Sub BuildingAModelPanelByPanel()
+        Dim T As String = ControlChars.Tab
+        Dim messages As New List(Of String)
+        Dim apply = Sub(button As Button) messages.AddRange(Answering(DialogResult.OK, Sub() button.PerformClick()))
+
+        ' The general values come first; an empty one is refused.
+        mForm.txtRowDim.Text = "3" : mForm.txtColDim.Text = "3" : mForm.txtAreaSize.Text = "1,5"
+        mForm.txtStockNumber.Text = "2" : mForm.txtFleetNumber.Text = "2"
+        mForm.txtActivityNumber.Text = "1" : mForm.txtProdNumber.Text = ""
+        mForm.txtHorizon.Text = "5" : mForm.txtOppC.Text = "0,03" : mForm.txtDisc.Text = "0,05" : mForm.txtEffortUnit.Text = "days"
+        Assert.Equal({"There isn't all general input data."}, Answering(DialogResult.OK, Sub() mForm.btnApplyGenPar.PerformClick()))
+        mForm.txtProdNumber.Text = "1"
+        Assert.Equal({"The parameter must be a number."}, Answering(DialogResult.OK, Sub() mForm.txtHorizon.Text = "five"))
+        Assert.Equal("", mForm.txtHorizon.Text)
+        mForm.txtHorizon.Text = "5"
+        apply(mForm.btnApplyGenPar)
+
+        mForm.btnMPAGrid.PerformClick()
+        TypeRows(mForm.dgvValuesMPA, "-1" & T & "0" & T & "1", "0" & T & "1" & T & "2", "1" & T & "2" & T & "2")
+        apply(mForm.btnApplyGrid)
+        mForm.cmbTypeMPA.Text = "HABITAT"
+        TypeRows(mForm.dgvValuesMPA, "-1" & T & "2" & T & "1", "2" & T & "1" & T & "0", "1" & T & "0" & T & "0")
+        apply(mForm.btnApplyGrid)
+        Assert.Equal("0,875", mForm.txtMean.Text)
+        mForm.cmbTypeMPA.Text = "DEPTH"
+        TypeRows(mForm.dgvValuesMPA, "-1" & T & "10" & T & "20", "10" & T & "20" & T & "30", "20" & T & "30" & T & "40")
+        apply(mForm.btnApplyGrid)
+        mForm.cmbTypeMPA.Text = "REGIME"
+        apply(mForm.btnApplyMPA)
+
+        mForm.btnBioPar.PerformClick()
+        Assert.Equal({"The cell value must be a number."}, Answering(DialogResult.OK, Sub() TypeRows(mForm.dgvValuesBio, T & "big")))
+        Assert.Null(mForm.dgvValuesBio(1, 0).Value)
+        TypeRows(mForm.dgvValuesBio, String.Join(T, "Hake", "2,5", "0,3", "1", "0,2", "0,2", "0,4", "0,1"), _
+                                     String.Join(T, "Mullet", "0,8", "0,5", "1", "0,05", "0,4", "0,1", "0,1"))
+        apply(mForm.btnApplyStock)
+        Dim initial()() As String = {New String() {T & "100" & T & "120", "80" & T & "100" & T & "90", "60" & T & "70" & T & "50"}, _
+                                     New String() {T & "20" & T & "20", "20" & T & "20" & T & "20", "20" & T & "20" & T & "20"}, _
+                                     New String() {T & "1,5" & T & "1,5", "1,5" & T & "1,5" & T & "1,5", "1,5" & T & "1,5" & T & "1,5"}, _
+                                     New String() {T & "40" & T & "30", "50" & T & "40" & T & "30", "20" & T & "30" & T & "40"}, _
+                                     New String() {T & "100" & T & "100", "100" & T & "100" & T & "100", "100" & T & "100" & T & "100"}, _
+                                     New String() {T & "0,3" & T & "0,3", "0,3" & T & "0,3" & T & "0,3", "0,3" & T & "0,3" & T & "0,3"}}
+        For k As Integer = 0 To 5
+            mForm.cmbIniConditionsBio.SelectedIndex = k
+            TypeRows(mForm.dgvIniConditionsBio, initial(k))
+            apply(mForm.btnApplyIniBio)
+        Next
+        apply(mForm.btnApplyBioPar)
+
+        mForm.btnEcoPar.PerformClick()
+        TypeRows(mForm.dgvValuesEco, String.Join(T, "Trawlers", "0,05", "10", "2", "3", "0,4", "12", "200", "100", "50", "0", "4", "1000", "10", "2"), _
+                                     String.Join(T, "Artisanal", "0,02", "4", "1", "1", "0,5", "8", "180", "20", "10", "0", "2", "200", "5", "3"))
+        mForm.txtOmega.Text = "0,6"
+        apply(mForm.btnApplyFleets)
+        TypeRows(mForm.dgvEcoMatrix, "5" & T & "8", "6" & T & "9")
+
+        mForm.btnEffortGrid.Enabled = True
+        mForm.btnEffortGrid.PerformClick()
+        mForm.cmbIniEffort.SelectedIndex = 0
+        TypeRows(mForm.dgvEffortGrid, T & T & "10", T & "10" & T & "20", "10" & T & "20" & T & "30")
+        apply(mForm.btnApplyFleetEffort)
+        mForm.cmbIniEffort.SelectedIndex = 1
+        TypeRows(mForm.dgvEffortGrid, T & T & "0", T & "0" & T & "15", "0" & T & "15" & T & "20")
+        apply(mForm.btnApplyFleetEffort)
+        mForm.btnEcoPar.PerformClick()
+        apply(mForm.btnApplyEcoPar)
+
+        mForm.btnInterMatrix.PerformClick()
+        TypeRows(mForm.dgvInterMatrix, "", "1" & T & "0", "1" & T & "1")
+        TypeRows(mForm.dgvInterStockFleet, "1" & T & "1", "1" & T & "0")
+        TypeRows(mForm.dgvInterRecreation, "1")
+        apply(mForm.btnApplyInterMatrix)
+
+        mForm.btnBioEcoPar.PerformClick()
+        TypeRows(mForm.dgvBioEcoPar, "0,3" & T & "0,1", "0,2")
+        apply(mForm.btnApplyBioEcoPar)
+
+        mForm.btnRecreaEcoPar.PerformClick()
+        TypeRows(mForm.dgvConsumersRecr, String.Join(T, "Diving", "0,5", "0,2", "", "500", "100", "0,1", "30"))
+        TypeRows(mForm.dgvProducersRecr, String.Join(T, "Dive centre", "0,1", "2", "1", "1", "200", "500", "300", "5000", "Diving", "1000"))
+        apply(mForm.btnApplyRecrPar)
+
+        Assert.Empty(messages)
+        Assert.True(mForm.SimulationToolStripButton.Enabled)
+        ' Every part applied: the whole model is saved, as the example file holds it.
+        Dim saved As String = NewFile("built.txt")
+        mForm.svfSaveInput.FileName = saved
+        Answering(DialogResult.OK, Sub() mForm.SaveToolStripButton.PerformClick())
+        Dim expected As Dictionary(Of String, String) = ReadKeys(DataFile("small-model.txt"))
+        Assert.Equal(expected.OrderBy(Function(p) p.Key), ReadKeys(saved).OrderBy(Function(p) p.Key))
+    End Sub
+
 End Class

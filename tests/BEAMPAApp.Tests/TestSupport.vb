@@ -84,4 +84,21 @@ Friend Module TestSupport
         Return texts
     End Function
 
+    ''' <summary>
+    ''' Types tab-separated rows into a grid from its first cell, as a user edits the cells one by
+    ''' one; an empty field leaves its cell alone.
+    ''' </summary>
+    Friend Sub TypeRows(ByVal grid As DataGridView, ParamArray rows() As String)
+        For row As Integer = 0 To rows.Length - 1
+            Dim fields() As String = rows(row).Split(ControlChars.Tab)
+            For column As Integer = 0 To fields.Length - 1
+                If fields(column) = "" Then Continue For
+                grid.CurrentCell = grid(column, row)
+                grid.BeginEdit(True)
+                grid.EditingControl.Text = fields(column)
+                grid.EndEdit()
+            Next
+        Next
+    End Sub
+
 End Module
