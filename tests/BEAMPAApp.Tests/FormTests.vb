@@ -43,6 +43,15 @@ Public Class FormTests
                 Assert.Equal(i = j, panels(j).Visible)
             Next
         Next
+        ' Input and Output, on the toolbar and in the Parameters menu, switch the left column.
+        mForm.InputToolStripButton.PerformClick()
+        Assert.True(mForm.grpInputPar.Visible And mForm.grpMPA.Visible And Not mForm.grpOutputPar.Visible)
+        mForm.OutputToolStripButton.PerformClick()
+        Assert.True(mForm.grpOutputPar.Visible And mForm.grpChart.Visible And Not mForm.grpInputPar.Visible)
+        mForm.InputToolStripMenuItem.PerformClick()
+        Assert.True(mForm.grpInputPar.Visible And mForm.grpMPA.Visible And Not mForm.grpChart.Visible)
+        mForm.OutputToolStripMenuItem.PerformClick()
+        Assert.True(mForm.grpOutputPar.Visible And mForm.grpTable.Visible And Not mForm.grpMPA.Visible)
     End Sub
 
     <Fact>
@@ -59,6 +68,9 @@ Public Class FormTests
         Assert.Equal(30.0, mForm.dgvEffortGrid.Rows(2).Cells(2).Value)
         Assert.Equal(8.0, mForm.dgvEcoMatrix.Rows(0).Cells(1).Value)
         Assert.Equal("Artisanal", mForm.dgvInterStockFleet.Columns(1).HeaderText)
+        ' The regime by fleet matrix: PARTIAL_TAKE_ZONE is open to Trawlers only.
+        Assert.Equal("PARTIAL_TAKE_ZONE", mForm.dgvInterMatrix.Rows(1).HeaderCell.Value)
+        Assert.Equal(CByte(1), mForm.dgvInterMatrix.Rows(1).Cells(0).Value)
         Assert.True(mForm.dgvInterStockFleet.Columns(1).Width > 20)
         Assert.Equal("Dive centre", mForm.dgvProducersRecr.Rows(0).Cells(0).Value)
         Assert.True(mForm.SimulationToolStripButton.Enabled)
