@@ -30,14 +30,14 @@ Public Class FormTests
         Assert.NotNull(GetMember(mForm, "mfrmSeries"))
         Assert.False(mForm.SimulationToolStripButton.Enabled)
 
-        ' Each button shows its own panel, and only that one.
+        ' Once a model is open, each button shows its own panel, and only that one.
+        OpenFile(DataFile("small-model.txt"))
         Dim panels As GroupBox() = {mForm.grpGeneral, mForm.grpMPA, mForm.grpBioPar, mForm.grpEcoPar, mForm.grpEffortGrid, _
                                     mForm.grpInterMatrix, mForm.grpBioEcoPar, mForm.grpRecreation, mForm.grpTable, mForm.grpChart}
         Dim buttons As Button() = {mForm.btnGeneral, mForm.btnMPAGrid, mForm.btnBioPar, mForm.btnEcoPar, mForm.btnEffortGrid, _
                                    mForm.btnInterMatrix, mForm.btnBioEcoPar, mForm.btnRecreaEcoPar, mForm.btnTable, mForm.btnChart}
         For i As Integer = 0 To buttons.Length - 1
             mForm.grpInputPar.Visible = i < 8 : mForm.grpOutputPar.Visible = i >= 8
-            buttons(i).Enabled = True
             buttons(i).PerformClick()
             For j As Integer = 0 To panels.Length - 1
                 Assert.Equal(i = j, panels(j).Visible)
@@ -279,8 +279,15 @@ Public Class FormTests
         mForm.txtOmega.Text = "0,6"
         apply(mForm.btnApplyFleets)
         TypeRows(mForm.dgvEcoMatrix, "5" & T & "8", "6" & T & "9")
+        ' The fleets have no effort yet: the economic values wait for it.
+        Assert.Equal({"There isn't effort data for all fleets."}, Answering(DialogResult.OK, Sub() mForm.btnApplyEcoPar.PerformClick()))
 
-        mForm.btnEffortGrid.Enabled = True
+        mForm.btnInterMatrix.PerformClick()
+        TypeRows(mForm.dgvInterMatrix, "", "1" & T & "0", "1" & T & "1")
+        TypeRows(mForm.dgvInterStockFleet, "1" & T & "1", "1" & T & "0")
+        TypeRows(mForm.dgvInterRecreation, "1")
+        apply(mForm.btnApplyInterMatrix)
+
         mForm.btnEffortGrid.PerformClick()
         mForm.cmbIniEffort.SelectedIndex = 0
         TypeRows(mForm.dgvEffortGrid, T & T & "10", T & "10" & T & "20", "10" & T & "20" & T & "30")
@@ -288,14 +295,7 @@ Public Class FormTests
         mForm.cmbIniEffort.SelectedIndex = 1
         TypeRows(mForm.dgvEffortGrid, T & T & "0", T & "0" & T & "15", "0" & T & "15" & T & "20")
         apply(mForm.btnApplyFleetEffort)
-        mForm.btnEcoPar.PerformClick()
-        apply(mForm.btnApplyEcoPar)
-
-        mForm.btnInterMatrix.PerformClick()
-        TypeRows(mForm.dgvInterMatrix, "", "1" & T & "0", "1" & T & "1")
-        TypeRows(mForm.dgvInterStockFleet, "1" & T & "1", "1" & T & "0")
-        TypeRows(mForm.dgvInterRecreation, "1")
-        apply(mForm.btnApplyInterMatrix)
+        apply(mForm.btnApplyIniEffort)
 
         mForm.btnBioEcoPar.PerformClick()
         TypeRows(mForm.dgvBioEcoPar, "0,3" & T & "0,1", "0,2")
