@@ -84,11 +84,8 @@ Namespace AxMSChart20Lib
         Inherits Control
         Implements ISupportInitialize
 
-        Private ReadOnly mPlot As New MSChart20Lib.Plot
-        Private mValues As New List(Of Double())
-        Private mRowLabels As New List(Of String)
-        Private mRow As Integer = 1
-        Private mColumn As Integer = 1
+        Private ReadOnly mValues As New List(Of Double())
+        Private ReadOnly mRowLabels As New List(Of String)
         Private Shared ReadOnly mDefaultColors() As Color = {Color.Blue, Color.Red, Color.Green, Color.Orange, Color.Purple, Color.Brown}
 
         Public Sub New()
@@ -98,11 +95,7 @@ Namespace AxMSChart20Lib
 
         Public ReadOnly Property Legend As New MSChart20Lib.Legend
 
-        Public ReadOnly Property Plot As MSChart20Lib.Plot
-            Get
-                Return mPlot
-            End Get
-        End Property
+        Public ReadOnly Property Plot As New MSChart20Lib.Plot
 
         Public Property DataSource As Object
 
@@ -110,10 +103,10 @@ Namespace AxMSChart20Lib
 
         Public Property ColumnCount As Integer
             Get
-                Return mPlot.SeriesCollection.Items.Count
+                Return Plot.SeriesCollection.Items.Count
             End Get
             Set(ByVal value As Integer)
-                Dim oItems As List(Of MSChart20Lib.Series) = mPlot.SeriesCollection.Items
+                Dim oItems As List(Of MSChart20Lib.Series) = Plot.SeriesCollection.Items
                 While oItems.Count < value
                     oItems.Add(New MSChart20Lib.Series With {.Label = "C" & (oItems.Count + 1).ToString})
                 End While
@@ -144,52 +137,38 @@ Namespace AxMSChart20Lib
         End Property
 
         ''' <summary>The current series, from 1.</summary>
-        Public Property Column As Integer
-            Get
-                Return mColumn
-            End Get
-            Set(ByVal value As Integer)
-                mColumn = value
-            End Set
-        End Property
+        Public Property Column As Integer = 1
 
         ''' <summary>The current row, from 1.</summary>
-        Public Property Row As Integer
-            Get
-                Return mRow
-            End Get
-            Set(ByVal value As Integer)
-                mRow = value
-            End Set
-        End Property
+        Public Property Row As Integer = 1
 
         ''' <summary>The value at the current row and column.</summary>
         Public Property Data As Double
             Get
-                Return mValues(mRow - 1)(mColumn - 1)
+                Return mValues(Row - 1)(Column - 1)
             End Get
             Set(ByVal value As Double)
-                mValues(mRow - 1)(mColumn - 1) = value
+                mValues(Row - 1)(Column - 1) = value
                 Invalidate()
             End Set
         End Property
 
         Public Property ColumnLabel As String
             Get
-                Return mPlot.SeriesCollection(mColumn).Label
+                Return Plot.SeriesCollection(Column).Label
             End Get
             Set(ByVal value As String)
-                mPlot.SeriesCollection(mColumn).Label = value
+                Plot.SeriesCollection(Column).Label = value
                 Invalidate()
             End Set
         End Property
 
         Public Property RowLabel As String
             Get
-                Return mRowLabels(mRow - 1)
+                Return mRowLabels(Row - 1)
             End Get
             Set(ByVal value As String)
-                mRowLabels(mRow - 1) = value
+                mRowLabels(Row - 1) = value
                 Invalidate()
             End Set
         End Property
@@ -208,11 +187,11 @@ Namespace AxMSChart20Lib
         Protected Overrides Sub OnPaint(ByVal e As PaintEventArgs)
             MyBase.OnPaint(e)
             Dim g As Graphics = e.Graphics
-            Dim oSeries As List(Of MSChart20Lib.Series) = mPlot.SeriesCollection.Items
+            Dim oSeries As List(Of MSChart20Lib.Series) = Plot.SeriesCollection.Items
             Dim iLegendHeight As Integer = Font.Height * oSeries.Count + 4
-            Dim iLegendTop As Integer = If(Legend.Location.LocationType = MSChart20Lib.VtChLocationType.VtChLocationTypeTop, 2, Height - iLegendHeight)
-            Dim oArea As New Rectangle(50, 10, Width - 60, Height - 20 - Font.Height - iLegendHeight)
-            If Legend.Location.LocationType = MSChart20Lib.VtChLocationType.VtChLocationTypeTop Then oArea.Y += iLegendHeight
+            Dim bLegendOnTop As Boolean = Legend.Location.LocationType = MSChart20Lib.VtChLocationType.VtChLocationTypeTop
+            Dim iLegendTop As Integer = If(bLegendOnTop, 2, Height - iLegendHeight)
+            Dim oArea As New Rectangle(50, If(bLegendOnTop, 10 + iLegendHeight, 10), Width - 60, Height - 20 - Font.Height - iLegendHeight)
             If mValues.Count = 0 OrElse oSeries.Count = 0 OrElse oArea.Width < 10 OrElse oArea.Height < 10 Then Return
 
             Dim dMin As Double = 0, dMax As Double = 0

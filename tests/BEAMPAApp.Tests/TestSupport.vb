@@ -46,10 +46,6 @@ Friend Module TestSupport
         Return field.GetValue(target)
     End Function
 
-    Friend Function CallMember(ByVal target As Object, ByVal name As String, ParamArray args() As Object) As Object
-        Return target.GetType().GetMethod(name, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(target, args)
-    End Function
-
     ''' <summary>Opens the main window as the program does: its Load handler runs fNew.</summary>
     Friend Function OpenMainForm() As frmBEAMPA
         Dim form As New frmBEAMPA
