@@ -553,7 +553,7 @@ Public Class frmSeries
             mCmbBioCell = Nothing
             ' The grid reuses its editing control across cells, so this field may point at the
             ' same control for several columns. TryCast gives Nothing when the editor is not a
-            ' ComboBox. Reassigning the WithEvents field moves the TextChanged handler to the new
+            ' ComboBox. Reassigning the WithEvents field moves its handlers to the new
             ' control.
             mCmbBioCell = TryCast(e.Control, ComboBox)
         Catch ex As Exception
@@ -562,7 +562,7 @@ Public Class frmSeries
 
     End Sub
 
-    Private Sub mCmbBioCell_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles mCmbBioCell.TextChanged
+    Private Sub mCmbBioCell_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles mCmbBioCell.TextChanged, mCmbBioCell.SelectedIndexChanged
         Try
 
             'BEFORE ADDING THE DATA TO THE CELL IS CHECKED IF THE SELECTED OBJETCT EXISTS
@@ -601,7 +601,7 @@ Public Class frmSeries
 
     End Sub
 
-    Private Sub mCmbEcoCell_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles mCmbEcoCell.TextChanged
+    Private Sub mCmbEcoCell_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles mCmbEcoCell.TextChanged, mCmbEcoCell.SelectedIndexChanged
         Try
 
             'BEFORE ADDING THE DATA TO THE CELL IS CHECKED IF THE SELECTED OBJETCT EXISTS

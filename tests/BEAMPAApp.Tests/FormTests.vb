@@ -142,31 +142,39 @@ Public Class FormTests
         Assert.Equal(6, mForm.chrtSeries.RowCount)
         Assert.Equal("B for Hake (TOTAL)", mForm.dgvChart.Rows(0).HeaderCell.Value)
 
-        ' Series... : a user picks two series in the dialog and clicks OK.
+        ' Series... : a user picks three series in the dialog, each cell through the grid's own
+        ' editing list, and clicks OK. The grid is painted after, as on screen: OK reads the rows
+        ' above the last one displayed.
+        Dim pick = Sub(grid As DataGridView, items As String())
+                       For column As Integer = 0 To items.Length - 1
+                           grid.CurrentCell = grid(column, 0)
+                           grid.BeginEdit(True)
+                           Dim list As ComboBox = CType(grid.EditingControl, ComboBox)
+                           list.SelectedIndex = -1
+                           list.SelectedIndex = list.FindStringExact(items(column))
+                           grid.EndEdit()
+                       Next
+                       grid.Refresh()
+                   End Sub
         Using chooser As New Timer With {.Interval = 100}
             AddHandler chooser.Tick, Sub()
                                          Dim dialog As frmSeries = Application.OpenForms.OfType(Of frmSeries)().FirstOrDefault()
                                          If dialog Is Nothing OrElse Not dialog.Visible Then Return
                                          chooser.Stop()
-                                         Dim row As Integer = dialog.dgvEcoSeries.Rows.Add()
-                                         dialog.dgvEcoSeries(0, row).Value = modDeclare.Pro
-                                         dialog.dgvEcoSeries(1, row).Value = "Artisanal" : dialog.dgvEcoSeries(1, row).Tag = 2
-                                         dialog.dgvEcoSeries(2, row).Value = "OPEN_ACCESS"
-                                         row = dialog.dgvBioEcoSeries.Rows.Add()
-                                         dialog.dgvBioEcoSeries(0, row).Value = modDeclare.F
-                                         dialog.dgvBioEcoSeries(1, row).Value = "Hake" : dialog.dgvBioEcoSeries(1, row).Tag = 1
-                                         dialog.dgvBioEcoSeries(2, row).Value = "Trawlers" : dialog.dgvBioEcoSeries(2, row).Tag = 1
-                                         dialog.dgvBioEcoSeries(3, row).Value = AREA_TOTAL
+                                         pick(dialog.dgvBioSeries, {modDeclare.STOCK_B0, "Mullet", AREA_TOTAL})
+                                         pick(dialog.dgvEcoSeries, {modDeclare.Pro, "Artisanal", "OPEN_ACCESS"})
+                                         pick(dialog.dgvBioEcoSeries, {modDeclare.F, "Mullet", "Trawlers", AREA_TOTAL})
                                          dialog.btnOK.PerformClick()
                                      End Sub
             chooser.Start()
             Assert.Empty(Answering(DialogResult.Cancel, Sub() mForm.btnSeries.PerformClick()))
         End Using
 
-        Assert.Equal(2, mForm.chrtSeries.ColumnCount)
-        Assert.Equal("Profit for Artisanal (OPEN_ACCESS)", mForm.dgvChart.Rows(0).HeaderCell.Value)
-        Assert.Equal("F for Hake-Trawlers (TOTAL) (* 1000)", mForm.dgvChart.Rows(1).HeaderCell.Value)
-        For column As Integer = 1 To 2
+        Assert.Equal(3, mForm.chrtSeries.ColumnCount)
+        Assert.Equal("B for Mullet (TOTAL)", mForm.dgvChart.Rows(0).HeaderCell.Value)
+        Assert.Equal("Profit for Artisanal (OPEN_ACCESS)", mForm.dgvChart.Rows(1).HeaderCell.Value)
+        Assert.Equal("F for Mullet-Trawlers (TOTAL) (* 1000)", mForm.dgvChart.Rows(2).HeaderCell.Value)
+        For column As Integer = 1 To 3
             mForm.chrtSeries.Column = column
             Assert.Equal(CStr(mForm.dgvChart.Rows(column - 1).HeaderCell.Value), mForm.chrtSeries.ColumnLabel)
             For year As Integer = 0 To 5
@@ -174,11 +182,12 @@ Public Class FormTests
                 Assert.Equal(CInt(CDbl(mForm.dgvChart.Rows(column - 1).Cells(year).Value)), mForm.chrtSeries.Data)
             Next
         Next
-        ' Profit in the open-access cells of the Artisanal fleet, year 1.
+        ' The picked stock's own biomass, and the picked fleet's own profit in its open-access cells.
         Dim oEconomics() As cEconomic = CType(GetMember(mForm, "moEconomics"), cEconomic())
         Dim oMPAGrid As cMPAGrid = CType(GetMember(mForm, "moMPAGrid"), cMPAGrid)
+        Assert.Equal(Format(TotalBiomass(1, 2), "#0.####"), mForm.dgvChart.Rows(0).Cells(2).Value)
         Assert.Equal(Format(fAddMatrixForCalculableValue(oEconomics(1).fFleets(1).fPro, oMPAGrid.fMPAValues, regimeValues.OPEN_ACCESS), "#0.####"), _
-                     mForm.dgvChart.Rows(0).Cells(1).Value)
+                     mForm.dgvChart.Rows(1).Cells(1).Value)
 
         ' Show chart draws the same series again.
         mForm.chrtSeries.RowCount = 0
