@@ -84,6 +84,7 @@ Partial Public Class frmBEAMPA
             dgvInterStockFleet.Columns(c - 1).HeaderText = CStr(dgvValuesEco.Rows(c - 1).Cells(0).Value)
             dgvEcoMatrix.Rows(c - 1).HeaderCell.Value = dgvValuesEco.Rows(c - 1).Cells(0).Value
         Next
+        dgvInterStockFleet.AutoResizeColumns()
 
         'Defining the data source for the combo of effort
         Dim dtDatos As System.Data.DataTable
@@ -369,6 +370,7 @@ Partial Public Class frmBEAMPA
                     ' dgvInterMatrix must already have at least one column per fleet.
                     dgvInterMatrix.Columns(idFleet1).HeaderText = CStr(dgvValuesEco.Rows(idFleet1).Cells(0).Value)
                 Next
+                dgvInterMatrix.AutoResizeColumns()
 
                 ' One row per regimeValues member. GetUpperBound is the last index, so an enum
                 ' with 4 members gives 3 + 1 = 4 rows.

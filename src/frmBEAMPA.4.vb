@@ -17,9 +17,9 @@ Partial Public Class frmBEAMPA
 
                 Case typeMPA.REGIME
 
-                    ' The colour is looked up by the cell value's text. A value with no key throws
-                    ' and lands in the Catch below.
-                    e.CellStyle.BackColor = Color.FromName(mcolColorRegimeValues.Item(e.Value.ToString))
+                    ' The colour is looked up by the cell value's text. A value with no key keeps
+                    ' the cell's colour until CellValueChanged puts the old value back.
+                    If mcolColorRegimeValues.Contains(e.Value.ToString) Then e.CellStyle.BackColor = Color.FromName(mcolColorRegimeValues.Item(e.Value.ToString))
 
                 Case typeMPA.HABITAT
 

@@ -252,6 +252,9 @@ Public Class FormTests
 
         mForm.btnMPAGrid.PerformClick()
         TypeRows(mForm.dgvValuesMPA, "-1" & T & "0" & T & "1", "0" & T & "1" & T & "2", "1" & T & "2" & T & "2")
+        ' A regime out of range is refused and the cell gets its old value back.
+        Assert.Equal({"The correct cell values are: -1, 0, 1, 2"}, Answering(DialogResult.OK, Sub() TypeRows(mForm.dgvValuesMPA, T & "5")))
+        Assert.Equal("0", CStr(mForm.dgvValuesMPA(1, 0).Value))
         apply(mForm.btnApplyGrid)
         mForm.cmbTypeMPA.Text = "HABITAT"
         TypeRows(mForm.dgvValuesMPA, "-1" & T & "2" & T & "1", "2" & T & "1" & T & "0", "1" & T & "0" & T & "0")
@@ -292,6 +295,8 @@ Public Class FormTests
         Assert.Equal({"There isn't effort data for all fleets."}, Answering(DialogResult.OK, Sub() mForm.btnApplyEcoPar.PerformClick()))
 
         mForm.btnInterMatrix.PerformClick()
+        ' Each fleet column is wide enough to show its name.
+        Assert.True(mForm.dgvInterMatrix.Columns(1).Width > 20 And mForm.dgvInterStockFleet.Columns(1).Width > 20)
         TypeRows(mForm.dgvInterMatrix, "", "1" & T & "0", "1" & T & "1")
         TypeRows(mForm.dgvInterStockFleet, "1" & T & "1", "1" & T & "0")
         TypeRows(mForm.dgvInterRecreation, "1")
