@@ -286,6 +286,11 @@ Public Class frmSeries
             mCmbEcoCell = Nothing
             mCmbBioEcoCell = Nothing
 
+            ' Rows go before columns: under Mono a grid cleared of its columns while it holds only
+            ' its new row gets no new row when fNew adds the columns again.
+            dgvBioSeries.Rows.Clear()
+            dgvEcoSeries.Rows.Clear()
+            dgvBioEcoSeries.Rows.Clear()
             dgvBioSeries.Columns.Clear()
             dgvEcoSeries.Columns.Clear()
             dgvBioEcoSeries.Columns.Clear()

@@ -156,19 +156,24 @@ Public Class FormTests
                        Next
                        grid.Refresh()
                    End Sub
-        Using chooser As New Timer With {.Interval = 100}
-            AddHandler chooser.Tick, Sub()
-                                         Dim dialog As frmSeries = Application.OpenForms.OfType(Of frmSeries)().FirstOrDefault()
-                                         If dialog Is Nothing OrElse Not dialog.Visible Then Return
-                                         chooser.Stop()
-                                         pick(dialog.dgvBioSeries, {modDeclare.STOCK_B0, "Mullet", AREA_TOTAL})
-                                         pick(dialog.dgvEcoSeries, {modDeclare.Pro, "Artisanal", "OPEN_ACCESS"})
-                                         pick(dialog.dgvBioEcoSeries, {modDeclare.F, "Mullet", "Trawlers", AREA_TOTAL})
-                                         dialog.btnOK.PerformClick()
-                                     End Sub
-            chooser.Start()
-            Assert.Empty(Answering(DialogResult.Cancel, Sub() mForm.btnSeries.PerformClick()))
-        End Using
+        Dim choose = Sub(picks As Action(Of frmSeries))
+                         Using chooser As New Timer With {.Interval = 100}
+                             AddHandler chooser.Tick, Sub()
+                                                          Dim dialog As frmSeries = Application.OpenForms.OfType(Of frmSeries)().FirstOrDefault()
+                                                          If dialog Is Nothing OrElse Not dialog.Visible Then Return
+                                                          chooser.Stop()
+                                                          picks(dialog)
+                                                          dialog.btnOK.PerformClick()
+                                                      End Sub
+                             chooser.Start()
+                             Assert.Empty(Answering(DialogResult.Cancel, Sub() mForm.btnSeries.PerformClick()))
+                         End Using
+                     End Sub
+        choose(Sub(dialog)
+                   pick(dialog.dgvBioSeries, {modDeclare.STOCK_B0, "Mullet", AREA_TOTAL})
+                   pick(dialog.dgvEcoSeries, {modDeclare.Pro, "Artisanal", "OPEN_ACCESS"})
+                   pick(dialog.dgvBioEcoSeries, {modDeclare.F, "Mullet", "Trawlers", AREA_TOTAL})
+               End Sub)
 
         Assert.Equal(3, mForm.chrtSeries.ColumnCount)
         Assert.Equal("B for Mullet (TOTAL)", mForm.dgvChart.Rows(0).HeaderCell.Value)
@@ -193,6 +198,11 @@ Public Class FormTests
         mForm.chrtSeries.RowCount = 0
         mForm.btnShowChart.PerformClick()
         Assert.Equal(6, mForm.chrtSeries.RowCount)
+
+        ' Series... each time offers a new row to pick in, in the grids left alone before too.
+        choose(Sub(dialog) pick(dialog.dgvEcoSeries, {modDeclare.EFFORT, "Artisanal", AREA_TOTAL}))
+        choose(Sub(dialog) pick(dialog.dgvBioSeries, {modDeclare.STOCK_R0, "Mullet", AREA_TOTAL}))
+        Assert.Equal("R for Mullet (TOTAL)", mForm.dgvChart.Rows(0).HeaderCell.Value)
     End Sub
 
     <Fact>
