@@ -150,6 +150,8 @@ Public Class FormTests
                            grid.CurrentCell = grid(column, 0)
                            grid.BeginEdit(True)
                            Dim list As ComboBox = CType(grid.EditingControl, ComboBox)
+                           ' Cleared first: Mono's list opens on its first item, and a click on
+                           ' that item still counts as a pick.
                            list.SelectedIndex = -1
                            list.SelectedIndex = list.FindStringExact(items(column))
                            grid.EndEdit()
