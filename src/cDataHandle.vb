@@ -334,12 +334,14 @@ Public Class cDataHandle
                     strData = strData & colPrice(strIdStock & "-" & strIdFleet) & ControlChars.Tab
                 Else
                     strData = ""
+                    Exit For
                 End If
             Next
-            strIdStock = colIdStock(intColumn)
-            ' When the last stock's price is missing, the whole line is written empty, and
+            ' With no stocks there is no last cell. intColumn stops at a missing price, if any.
+            If colIdStock.Count > 0 Then strIdStock = colIdStock(intColumn)
+            ' When any stock's price is missing, the whole line is written empty, and
             ' fCreateDataObjects then skips that fleet.
-            If colPrice.Contains(strIdStock & "-" & strIdFleet) Then
+            If colIdStock.Count > 0 AndAlso colPrice.Contains(strIdStock & "-" & strIdFleet) Then
                 strData = strData & colPrice(strIdStock & "-" & strIdFleet)
             Else
                 strData = ""
@@ -488,12 +490,14 @@ Public Class cDataHandle
             For intColumn = 1 To colIdFleet.Count - 1
                 If Not colInterStockFleet.Contains(colIdStock(intRow) & "-" & colIdFleet(intColumn)) Then
                     strData = ""
+                    Exit For
                 Else
                     strData = strData & colInterStockFleet(colIdStock(intRow) & "-" & colIdFleet(intColumn)) & ControlChars.Tab
                 End If
             Next
             ' With no fleets the loop leaves intColumn at 1, and colIdFleet(1) would throw, so the
-            ' count is tested before the last cell.
+            ' count is tested before the last cell. A missing entry stops the loop there, so the
+            ' whole line is written empty.
             If colIdFleet.Count = 0 Then
                 strData = ""
             ElseIf Not colInterStockFleet.Contains(colIdStock(intRow) & "-" & colIdFleet(intColumn)) Then
@@ -568,9 +572,9 @@ Public Class cDataHandle
     End Sub
 
     ''' <summary>
-    ''' Writes the full input file from the built data objects. It has no Nothing, Count or Contains
-    ''' checks, so every grid, price, effort, F0 and interaction entry must exist for every id, or
-    ''' the lookup throws.
+    ''' Writes the full input file from the built data objects. It has no Nothing or Contains checks
+    ''' (only a price line counts its stocks), so every grid, price, effort, F0 and interaction
+    ''' entry must exist for every id, or the lookup throws.
     ''' </summary>
     Friend Sub fSaveInputData(ByVal fileInput As String, ByRef oMPAGrid As cMPAGrid, ByRef oBioParameters As cBioParameters, _
                               ByRef oEcoParameters As cEcoParameters, ByRef oInterMatrix As cInterMatrix, _
@@ -746,8 +750,10 @@ Public Class cDataHandle
                 strIdStock = oBioParameters.fIdStock(intColumn)
                 strData = strData & oEcoParameters.fPrice(strIdStock & "-" & strIdFleet) & ControlChars.Tab
             Next
-            strIdStock = oBioParameters.fIdStock(intColumn)
-            strData = strData & oEcoParameters.fPrice(strIdStock & "-" & strIdFleet)
+            If oBioParameters.fIdStock.Count > 0 Then
+                strIdStock = oBioParameters.fIdStock(intColumn)
+                strData = strData & oEcoParameters.fPrice(strIdStock & "-" & strIdFleet)
+            End If
 
             swInputData.WriteLine(STOCK_FLEET & strIdFleet & "=" & strData)
         Next

@@ -419,7 +419,7 @@ Public Class cSimulation
         Dim aux As String
 
         ' Activities take fRecreations slots 0 to iProducer - 1 as type 0. The second loop fills
-        ' slots iProducer to r - 1 as type 1.
+        ' slots iProducer to iProducer + r - 1 as type 1.
         iProducer = Me.moRecreParameters.fIdActivity.Count
         r = Me.moRecreParameters.fIdProducer.Count
 
@@ -446,11 +446,11 @@ Public Class cSimulation
         ' fill recreations object in economic (initial condition)
         '------------------------------------------------------------------------------
 
-        For j = iProducer To r - 1
+        For j = iProducer To iProducer + r - 1
 
-            ' Producer ids are read at the same positions as their slots, so this loop runs only
-            ' when fIdProducer holds more entries than fIdActivity.
-            idProducer = Me.moRecreParameters.fIdProducer(j + 1).ToString
+            ' Producer ids are read from position 1 on, as fCalculateRecreationVars places them
+            ' after the activities.
+            idProducer = Me.moRecreParameters.fIdProducer(j - iProducer + 1).ToString
             oRecreation = New cRecreation
             oRecreation.fNew(1, idProducer)
 

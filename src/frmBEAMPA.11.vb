@@ -153,7 +153,7 @@ Partial Public Class frmBEAMPA
     '-------------------------------------------------------------------
     Private Sub btnApplyBioPar_Click(ByVal sender As System.Object, _
                                      ByVal e As System.EventArgs) Handles btnApplyBioPar.Click
-        For i As Int32 = 1 To CType(dgvValuesBio.RowCount - 1, Int32)
+        For i As Int32 = 1 To CType(dgvValuesBio.RowCount, Int32)
             ' Item with a string key throws if the key is absent, so mcolB0, mcolR0 and mcolW0
             ' must already hold a key for every stock index, as btnApplyStock_Click adds them.
             If IsNothing(mcolB0.Item(i.ToString)) Or _

@@ -224,15 +224,15 @@ Partial Class frmBEAMPA
         ' Filling the bound list moves the selection; the handler waits until the list is loaded.
         RemoveHandler cmbTypeMPA.SelectedIndexChanged, AddressOf cmbTypeMPA_SelectedIndexChanged
         cmbTypeMPA.Items.Clear()
-        ' Both combos are bound to the same DataTable, so rows added once appear in both lists,
-        ' and under the form's binding context they share one position, so changing the selection
-        ' in one also moves the other.
+        ' Both combos are bound to the same DataTable, so rows added once appear in both lists.
+        ' cmbRowType has a binding context of its own, so each keeps its own selection.
         cmbTypeMPA.DataSource = dtTypeMPA
         cmbTypeMPA.DisplayMember = "text"
         cmbTypeMPA.ValueMember = "value"
 
         'INIZIALIZZAZIONE COMBO TIPO AREA MPA RIGHE
         cmbRowType.Items.Clear()
+        cmbRowType.BindingContext = New BindingContext()
         cmbRowType.DataSource = dtTypeMPA
         cmbRowType.DisplayMember = "text"
         cmbRowType.ValueMember = "value"

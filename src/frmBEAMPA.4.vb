@@ -260,9 +260,12 @@ Partial Public Class frmBEAMPA
             msTypeValue = cmbTypeValuesMPA.Text.Substring(0, mnPosition - 1)
 
             ' A Collection item cannot be replaced in place, so the old entry is removed and the
-            ' new name is added under the same key.
-            mcolColorRegimeValues.Remove(msTypeValue)
-            mcolColorRegimeValues.Add(clrTypeValuesMPA.Color.Name, msTypeValue)
+            ' new name is added under the same key, in the colours of the map type shown.
+            Dim colColor As Collection = mcolColorRegimeValues
+            If cmbTypeMPA.SelectedValue = typeMPA.HABITAT Then colColor = mcolColorHabitatValues
+            If cmbTypeMPA.SelectedValue = typeMPA.DEPTH Then colColor = mcolColorDepthValues
+            colColor.Remove(msTypeValue)
+            colColor.Add(clrTypeValuesMPA.Color.Name, msTypeValue)
 
         End If
 

@@ -31,7 +31,8 @@ Partial Public Class frmBEAMPA
 		Dim columnsKeyPhrase As Collection
 		Dim fileNameLocal As String
 
-		opfLoadInput.ShowDialog()
+		' Cancel keeps the data on screen, whatever file name the dialog still holds.
+		If opfLoadInput.ShowDialog() <> DialogResult.OK Then Exit Sub
 
 		fileNameLocal = opfLoadInput.FileName
 

@@ -352,7 +352,9 @@ Public Class frmSeries
 
         Try
             '********************* BIOLOGICAL *********************
-            lastBioRow = dgvBioSeries.Rows.GetLastRow(DataGridViewElementStates.Displayed)
+            ' The last row of each grid, shown or scrolled off, is its new row, which the loops
+            ' leave out.
+            lastBioRow = dgvBioSeries.RowCount - 1
 
             ' Two passes: the first counts complete rows to size the array exactly, the second
             ' fills it. Both passes must use the same condition, or the fill writes past the
@@ -396,7 +398,7 @@ Public Class frmSeries
 
 
             '********************* COMERCIAL FISHING *********************
-            lastEcoRow = dgvEcoSeries.Rows.GetLastRow(DataGridViewElementStates.Displayed)
+            lastEcoRow = dgvEcoSeries.RowCount - 1
 
             lastRow = 0
             For i = 0 To lastEcoRow - 1
@@ -429,7 +431,7 @@ Public Class frmSeries
 
 
             '********************* BIOLOGICAL - ECONOMICAL *********************
-            lastBioEcoRow = dgvBioEcoSeries.Rows.GetLastRow(DataGridViewElementStates.Displayed)
+            lastBioEcoRow = dgvBioEcoSeries.RowCount - 1
 
             lastRow = 0
             For i = 0 To lastBioEcoRow - 1

@@ -27,6 +27,9 @@ Public Class FormTests
         Assert.Equal(4, mForm.cmbTypeValuesMPA.Items.Count)
         Assert.Equal("BIOLOGICAL", mForm.cmbTypeOfData.Text)
         Assert.Equal("FLEETS", mForm.cmbColumnType.Text)
+        ' The interaction rows' type is a list of its own: picking it leaves the MPA map type alone.
+        Assert.Empty(Answering(DialogResult.OK, Sub() mForm.cmbRowType.Text = "HABITAT"))
+        Assert.Equal("REGIME", mForm.cmbTypeMPA.Text)
         Assert.NotNull(GetMember(mForm, "mfrmSeries"))
         Assert.False(mForm.SimulationToolStripButton.Enabled)
 
@@ -75,6 +78,10 @@ Public Class FormTests
         Assert.Equal("Dive centre", mForm.dgvProducersRecr.Rows(0).Cells(0).Value)
         Assert.True(mForm.SimulationToolStripButton.Enabled)
         Assert.True(mForm.btnBioPar.Enabled)
+        ' Open cancelled keeps what is on screen, though the dialog still names the last file.
+        mForm.txtHorizon.Text = "7"
+        Assert.Empty(Answering(DialogResult.Cancel, Sub() mForm.OpenToolStripMenuItem.PerformClick()))
+        Assert.Equal("7", mForm.txtHorizon.Text)
 
         Dim empty As String = NewFile("empty.txt")
         IO.File.WriteAllText(empty, "")
@@ -143,8 +150,7 @@ Public Class FormTests
         Assert.Equal("B for Hake (TOTAL)", mForm.dgvChart.Rows(0).HeaderCell.Value)
 
         ' Series... : a user picks three series in the dialog, each cell through the grid's own
-        ' editing list, and clicks OK. The grid is painted after, as on screen: OK reads the rows
-        ' above the last one displayed.
+        ' editing list, and clicks OK. The grid is painted after, as on screen.
         Dim pick = Sub(grid As DataGridView, items As String())
                        For column As Integer = 0 To items.Length - 1
                            grid.CurrentCell = grid(column, 0)
@@ -242,6 +248,20 @@ Public Class FormTests
         Assert.Empty(Answering(DialogResult.OK, Sub() mForm.SaveToolStripButton.PerformClick()))
         Dim expected As Dictionary(Of String, String) = ReadKeys(DataFile("small-model.txt"))
         Assert.Equal(expected.OrderBy(Function(p) p.Key), ReadKeys(saved).OrderBy(Function(p) p.Key))
+
+        ' A model with fleets and no stocks: each fleet's price line is written empty.
+        Dim noStocks As String = NewFile("no-stocks.txt")
+        Dim stockKeys As String() = {ROW_STOCK, STOCK_B0, STOCK_R0, STOCK_W0, INTER_STOCK_FLEET, FISHING_MORTALITY}
+        IO.File.WriteAllLines(noStocks, IO.File.ReadAllLines(DataFile("small-model.txt")) _
+            .Where(Function(line) Not stockKeys.Any(Function(key) Text.RegularExpressions.Regex.IsMatch(line, "^" & key & "\d"))) _
+            .Select(Function(line) If(line.StartsWith(N_STOCKS), N_STOCKS & "=0", line)))
+        OpenFile(noStocks)
+        mForm.svfSaveInput.FileName = NewFile("saved.txt")
+        Assert.Empty(Answering(DialogResult.OK, Sub() mForm.SaveToolStripButton.PerformClick()))
+        Dim savedKeys As Dictionary(Of String, String) = ReadKeys(mForm.svfSaveInput.FileName)
+        Assert.Equal("0", savedKeys(N_STOCKS))
+        Assert.Equal("", savedKeys(STOCK_FLEET & "2"))
+        Assert.Equal(expected(ROW_FLEET & "2"), savedKeys(ROW_FLEET & "2"))
     End Sub
 
     <Fact>
@@ -294,6 +314,8 @@ Public Class FormTests
             mForm.cmbIniConditionsBio.SelectedIndex = k
             TypeRows(mForm.dgvIniConditionsBio, initial(k))
             apply(mForm.btnApplyIniBio)
+            ' The last stock's values are still missing.
+            If k = 2 Then Assert.Equal({"There isn't all biological input data."}, Answering(DialogResult.OK, Sub() mForm.btnApplyBioPar.PerformClick()))
         Next
         apply(mForm.btnApplyBioPar)
 

@@ -34,6 +34,8 @@ Public Class SimulationTests
         Assert.Equal(6, oBiologics.Length)
         Assert.Equal(670.0, fAddMatrix(oBiologics(0).foStocks(0).fB))
         Assert.Equal(280.0, fAddMatrix(oBiologics(0).foStocks(1).fB))
+        ' Year 0 holds the activity, then the producer.
+        Assert.Equal("1", oNine(0).fRecreations(1).fIdProducer)
         ' S = B - C, where C sums the catches of the fleets: C = (1 - exp(-q E)) B, q = F0 / total E.
         Dim q As Double = 0.3 / 100
         Assert.Equal(120 * (1 - Math.Exp(-q * 10)), oBioEcos(0).fStockFleets(0, 0).fC(0, 2), 9)
