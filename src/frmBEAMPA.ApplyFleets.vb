@@ -129,22 +129,22 @@ Partial Public Class frmBEAMPA
     Private Sub fCreateEcoParameters()
 
         Dim nCont As Integer
-        Dim colBioParameters As Collection
+        Dim colIdFleet As Collection
         Dim colNameFleet As Collection
-        Dim colQ As Collection
-        Dim coloil As Collection
-        Dim colkwdays As Collection
-        Dim colVC As Collection
-        Dim colCC As Collection
-        Dim colRV As Collection
-        Dim colFC As Collection
-        Dim colICO As Collection
-        Dim colOVC As Collection
-        Dim colCRC As Collection
-        Dim colISO As Collection
-        Dim colKISO As Collection
-        Dim colRVC As Collection
-        Dim colExtra As Collection
+        Dim colComTax As Collection
+        Dim colFuel As Collection
+        Dim colIce As Collection
+        Dim colOtherDC As Collection
+        Dim colPart As Collection
+        Dim colNHDMax As Collection
+        Dim colNFDMax As Collection
+        Dim colCompCosts As Collection
+        Dim colMaintCosts As Collection
+        Dim colVarEff As Collection
+        Dim colCrewSize As Collection
+        Dim colK As Collection
+        Dim colCatch2 As Collection
+        Dim colPrice2 As Collection
 
         ' One stored effort grid is needed per combo entry, that is per fleet. The count is
         ' compared, not which keys exist.
@@ -158,27 +158,27 @@ Partial Public Class frmBEAMPA
             Exit Sub
         End If
 
-        colBioParameters = New Collection
+        colIdFleet = New Collection
         colNameFleet = New Collection
-        colQ = New Collection
-        coloil = New Collection
-        colkwdays = New Collection
-        colVC = New Collection
-        colCC = New Collection
-        colRV = New Collection
-        colFC = New Collection
-        colICO = New Collection
-        colOVC = New Collection
-        colCRC = New Collection
-        colISO = New Collection
-        colKISO = New Collection
-        colRVC = New Collection
-        colExtra = New Collection
+        colComTax = New Collection
+        colFuel = New Collection
+        colIce = New Collection
+        colOtherDC = New Collection
+        colPart = New Collection
+        colNHDMax = New Collection
+        colNFDMax = New Collection
+        colCompCosts = New Collection
+        colMaintCosts = New Collection
+        colVarEff = New Collection
+        colCrewSize = New Collection
+        colK = New Collection
+        colCatch2 = New Collection
+        colPrice2 = New Collection
 
         ' Every per-fleet collection is keyed by the fleet number as text, so index n in one lines
         ' up with index n in all the others.
         For nCont = 1 To dgvValuesEco.RowCount
-            colBioParameters.Add(nCont.ToString, nCont.ToString)
+            colIdFleet.Add(nCont.ToString, nCont.ToString)
 
             ' A fleet with no name gets a default, for example "Fleet3" for the third row.
             If IsNothing(dgvValuesEco.Rows(nCont - 1).Cells(0).Value) Then
@@ -192,87 +192,87 @@ Partial Public Class frmBEAMPA
             ' Cells 1 to 14 each feed one collection in a fixed order. A blank or non-numeric cell
             ' becomes 0 rather than stopping the build.
             If Not IsNumeric(dgvValuesEco.Rows(nCont - 1).Cells(1).Value) Then
-                colQ.Add(0, nCont.ToString)
+                colComTax.Add(0, nCont.ToString)
             Else
-                colQ.Add(CDbl(dgvValuesEco.Rows(nCont - 1).Cells(1).Value), nCont.ToString)
+                colComTax.Add(CDbl(dgvValuesEco.Rows(nCont - 1).Cells(1).Value), nCont.ToString)
             End If
 
             If Not IsNumeric(dgvValuesEco.Rows(nCont - 1).Cells(2).Value) Then
-                coloil.Add(0, nCont.ToString)
+                colFuel.Add(0, nCont.ToString)
             Else
-                coloil.Add(CDbl(dgvValuesEco.Rows(nCont - 1).Cells(2).Value), nCont.ToString)
+                colFuel.Add(CDbl(dgvValuesEco.Rows(nCont - 1).Cells(2).Value), nCont.ToString)
             End If
 
             If Not IsNumeric(dgvValuesEco.Rows(nCont - 1).Cells(3).Value) Then
-                colkwdays.Add(0, nCont.ToString)
+                colIce.Add(0, nCont.ToString)
             Else
-                colkwdays.Add(CDbl(dgvValuesEco.Rows(nCont - 1).Cells(3).Value), nCont.ToString)
+                colIce.Add(CDbl(dgvValuesEco.Rows(nCont - 1).Cells(3).Value), nCont.ToString)
             End If
 
             If Not IsNumeric(dgvValuesEco.Rows(nCont - 1).Cells(4).Value) Then
-                colVC.Add(0, nCont.ToString)
+                colOtherDC.Add(0, nCont.ToString)
             Else
-                colVC.Add(CDbl(dgvValuesEco.Rows(nCont - 1).Cells(4).Value), nCont.ToString)
+                colOtherDC.Add(CDbl(dgvValuesEco.Rows(nCont - 1).Cells(4).Value), nCont.ToString)
             End If
 
             If Not IsNumeric(dgvValuesEco.Rows(nCont - 1).Cells(5).Value) Then
-                colCC.Add(0, nCont.ToString)
+                colPart.Add(0, nCont.ToString)
             Else
-                colCC.Add(CDbl(dgvValuesEco.Rows(nCont - 1).Cells(5).Value), nCont.ToString)
+                colPart.Add(CDbl(dgvValuesEco.Rows(nCont - 1).Cells(5).Value), nCont.ToString)
             End If
 
             If Not IsNumeric(dgvValuesEco.Rows(nCont - 1).Cells(6).Value) Then
-                colRV.Add(0, nCont.ToString)
+                colNHDMax.Add(0, nCont.ToString)
             Else
-                colRV.Add(CDbl(dgvValuesEco.Rows(nCont - 1).Cells(6).Value), nCont.ToString)
+                colNHDMax.Add(CDbl(dgvValuesEco.Rows(nCont - 1).Cells(6).Value), nCont.ToString)
             End If
 
             If Not IsNumeric(dgvValuesEco.Rows(nCont - 1).Cells(7).Value) Then
-                colFC.Add(0, nCont.ToString)
+                colNFDMax.Add(0, nCont.ToString)
             Else
-                colFC.Add(CDbl(dgvValuesEco.Rows(nCont - 1).Cells(7).Value), nCont.ToString)
+                colNFDMax.Add(CDbl(dgvValuesEco.Rows(nCont - 1).Cells(7).Value), nCont.ToString)
             End If
 
             If Not IsNumeric(dgvValuesEco.Rows(nCont - 1).Cells(8).Value) Then
-                colICO.Add(0, nCont.ToString)
+                colCompCosts.Add(0, nCont.ToString)
             Else
-                colICO.Add(CDbl(dgvValuesEco.Rows(nCont - 1).Cells(8).Value), nCont.ToString)
+                colCompCosts.Add(CDbl(dgvValuesEco.Rows(nCont - 1).Cells(8).Value), nCont.ToString)
             End If
 
             If Not IsNumeric(dgvValuesEco.Rows(nCont - 1).Cells(9).Value) Then
-                colOVC.Add(0, nCont.ToString)
+                colMaintCosts.Add(0, nCont.ToString)
             Else
-                colOVC.Add(CDbl(dgvValuesEco.Rows(nCont - 1).Cells(9).Value), nCont.ToString)
+                colMaintCosts.Add(CDbl(dgvValuesEco.Rows(nCont - 1).Cells(9).Value), nCont.ToString)
             End If
 
             If Not IsNumeric(dgvValuesEco.Rows(nCont - 1).Cells(10).Value) Then
-                colCRC.Add(0, nCont.ToString)
+                colVarEff.Add(0, nCont.ToString)
             Else
-                colCRC.Add(CDbl(dgvValuesEco.Rows(nCont - 1).Cells(10).Value), nCont.ToString)
+                colVarEff.Add(CDbl(dgvValuesEco.Rows(nCont - 1).Cells(10).Value), nCont.ToString)
             End If
 
             If Not IsNumeric(dgvValuesEco.Rows(nCont - 1).Cells(11).Value) Then
-                colISO.Add(0, nCont.ToString)
+                colCrewSize.Add(0, nCont.ToString)
             Else
-                colISO.Add(CDbl(dgvValuesEco.Rows(nCont - 1).Cells(11).Value), nCont.ToString)
+                colCrewSize.Add(CDbl(dgvValuesEco.Rows(nCont - 1).Cells(11).Value), nCont.ToString)
             End If
 
             If Not IsNumeric(dgvValuesEco.Rows(nCont - 1).Cells(12).Value) Then
-                colKISO.Add(0, nCont.ToString)
+                colK.Add(0, nCont.ToString)
             Else
-                colKISO.Add(CDbl(dgvValuesEco.Rows(nCont - 1).Cells(12).Value), nCont.ToString)
+                colK.Add(CDbl(dgvValuesEco.Rows(nCont - 1).Cells(12).Value), nCont.ToString)
             End If
 
             If Not IsNumeric(dgvValuesEco.Rows(nCont - 1).Cells(13).Value) Then
-                colRVC.Add(0, nCont.ToString)
+                colCatch2.Add(0, nCont.ToString)
             Else
-                colRVC.Add(CDbl(dgvValuesEco.Rows(nCont - 1).Cells(13).Value), nCont.ToString)
+                colCatch2.Add(CDbl(dgvValuesEco.Rows(nCont - 1).Cells(13).Value), nCont.ToString)
             End If
 
             If Not IsNumeric(dgvValuesEco.Rows(nCont - 1).Cells(14).Value) Then
-                colExtra.Add(0, nCont.ToString)
+                colPrice2.Add(0, nCont.ToString)
             Else
-                colExtra.Add(CDbl(dgvValuesEco.Rows(nCont - 1).Cells(14).Value), nCont.ToString)
+                colPrice2.Add(CDbl(dgvValuesEco.Rows(nCont - 1).Cells(14).Value), nCont.ToString)
             End If
         Next
 
@@ -284,32 +284,32 @@ Partial Public Class frmBEAMPA
         ' A new object on every apply, so nothing from an earlier parameter set carries over.
         moEcoParameters = New cEcoParameters
 
-        moEcoParameters.fNew(colBioParameters, colNameFleet, colQ, coloil, _
-                             colkwdays, colVC, colCC, colRV, colFC, colICO, _
-                             colOVC, colCRC, colISO, mcolPrice, CDbl(txtOmega.Text), _
-                             colKISO, colRVC, colExtra, mcolEffort)
+        moEcoParameters.fNew(colIdFleet, colNameFleet, colComTax, colFuel, _
+                             colIce, colOtherDC, colPart, colNHDMax, colNFDMax, colCompCosts, _
+                             colMaintCosts, colVarEff, colCrewSize, mcolPrice, CDbl(txtOmega.Text), _
+                             colK, colCatch2, colPrice2, mcolEffort)
 
         mNewEcoPar = True
 
         ' One column per fleet in the parameter set just built.
         dgvBioEcoPar.ColumnCount = moEcoParameters.fIdFleet.Count
 
-        colBioParameters = Nothing
+        colIdFleet = Nothing
         colNameFleet = Nothing
-        colQ = Nothing
-        coloil = Nothing
-        colkwdays = Nothing
-        colVC = Nothing
-        colCC = Nothing
-        colRV = Nothing
-        colFC = Nothing
-        colICO = Nothing
-        colOVC = Nothing
-        colCRC = Nothing
-        colISO = Nothing
-        colKISO = Nothing
-        colRVC = Nothing
-        colExtra = Nothing
+        colComTax = Nothing
+        colFuel = Nothing
+        colIce = Nothing
+        colOtherDC = Nothing
+        colPart = Nothing
+        colNHDMax = Nothing
+        colNFDMax = Nothing
+        colCompCosts = Nothing
+        colMaintCosts = Nothing
+        colVarEff = Nothing
+        colCrewSize = Nothing
+        colK = Nothing
+        colCatch2 = Nothing
+        colPrice2 = Nothing
 
         'Modifing Run Simulation Button
         fActivateRunSimulation()

@@ -4,28 +4,28 @@ Partial Public Class frmBEAMPA
     Private Sub btnApplyRecrPar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnApplyRecrPar.Click
 
         Dim nRow As Integer
-        Dim colIdActMPA As New Collection()
-        Dim colIndexActMPA As New Collection()
-        Dim colNamesActMPA As New Collection()
-        Dim colRatioProduction As New Collection()
-        Dim colCosts As New Collection()
-        Dim colPriceLandings As New Collection()
-        Dim colRatioPresence As New Collection()
-        Dim colIndexCons As New Collection()
-        Dim colCostCons As New Collection()
-        Dim colPriceLandingCons As New Collection()
-        Dim colFixedCosCons As New Collection()
-        Dim colVariableCosCons As New Collection()
-        Dim colFixedCosProd As New Collection()
-        Dim colVariableCosProd As New Collection()
-        Dim colRatioFishCosProd As New Collection()
-        Dim colRatioLandCosProd As New Collection()
-        Dim colIndexProd As New Collection()
-        Dim colRatioFishProd As New Collection()
-        Dim colNamesProd As New Collection()
-        Dim colTypeCostsActRecr As New Collection()
-        Dim colRatioDisVariableCosProd As New Collection()
-        Dim colRatioDisVariableCosCons As New Collection()
+        Dim colIdActivity As New Collection()
+        Dim colIdProducer As New Collection()
+        Dim colNameActivity As New Collection()
+        Dim colRevSecondActivities As New Collection()
+        Dim colc2rProducer As New Collection()
+        Dim colc1rProducer As New Collection()
+        Dim colr_t0 As New Collection()
+        Dim colpy_t0 As New Collection()
+        Dim colbetaConsumer As New Collection()
+        Dim colgammaConsumer As New Collection()
+        Dim collambdaConsumer As New Collection()
+        Dim colUserMaxNumber As New Collection()
+        Dim colc21rProducer As New Collection()
+        Dim colc22rProducer As New Collection()
+        Dim colc23rProducer As New Collection()
+        Dim colNODProducer As New Collection()
+        Dim colc5rProducer As New Collection()
+        Dim colRecCapital As New Collection()
+        Dim colNameProducer As New Collection()
+        Dim colMainActivity As New Collection()
+        Dim colc4rProducer As New Collection()
+        Dim coly_t0 As New Collection()
 
         ' Both grids need at least one row; an empty grid would give fNew collections with no
         ' activities or producers.
@@ -48,23 +48,23 @@ Partial Public Class frmBEAMPA
             ' Every collection in both loops is keyed by the 1-based row number as a string. Each
             ' row adds exactly one entry per collection, so the same key finds the same activity
             ' or producer everywhere.
-            colIdActMPA.Add(nRow.ToString(), nRow.ToString)
+            colIdActivity.Add(nRow.ToString(), nRow.ToString)
 
             ' The Nothing test must come first, because calling Equals on a Nothing cell value
             ' would throw.
             If IsNothing(Me.dgvConsumersRecr.Rows(nRow - 1).Cells(0).Value) Then
 
-                colNamesActMPA.Add("Activity" + nRow.ToString(), nRow.ToString)
+                colNameActivity.Add("Activity" + nRow.ToString(), nRow.ToString)
 
             Else
 
                 If Me.dgvConsumersRecr.Rows(nRow - 1).Cells(0).Value.Equals("") Then
 
-                    colNamesActMPA.Add("Activity" + nRow.ToString(), nRow.ToString)
+                    colNameActivity.Add("Activity" + nRow.ToString(), nRow.ToString)
 
                 Else
 
-                    colNamesActMPA.Add(Me.dgvConsumersRecr.Rows(nRow - 1).Cells(0).Value, nRow.ToString)
+                    colNameActivity.Add(Me.dgvConsumersRecr.Rows(nRow - 1).Cells(0).Value, nRow.ToString)
 
                 End If
 
@@ -74,96 +74,96 @@ Partial Public Class frmBEAMPA
             ' from any collection.
             If Not IsNumeric(Me.dgvConsumersRecr.Rows(nRow - 1).Cells(1).Value) Then
 
-                colCostCons.Add(0, nRow.ToString)
+                colbetaConsumer.Add(0, nRow.ToString)
 
             Else
 
-                colCostCons.Add(CDbl(Me.dgvConsumersRecr.Rows(nRow - 1).Cells(1).Value), nRow.ToString)
+                colbetaConsumer.Add(CDbl(Me.dgvConsumersRecr.Rows(nRow - 1).Cells(1).Value), nRow.ToString)
 
             End If
 
             If Not IsNumeric(Me.dgvConsumersRecr.Rows(nRow - 1).Cells(2).Value) Then
 
-                colPriceLandingCons.Add(0, nRow.ToString)
+                colgammaConsumer.Add(0, nRow.ToString)
 
             Else
 
-                colPriceLandingCons.Add(CDbl(Me.dgvConsumersRecr.Rows(nRow - 1).Cells(2).Value), nRow.ToString)
+                colgammaConsumer.Add(CDbl(Me.dgvConsumersRecr.Rows(nRow - 1).Cells(2).Value), nRow.ToString)
 
             End If
 
             If Not IsNumeric(Me.dgvConsumersRecr.Rows(nRow - 1).Cells(3).Value) Then
 
-                colFixedCosCons.Add(0, nRow.ToString)
+                collambdaConsumer.Add(0, nRow.ToString)
 
             Else
 
-                colFixedCosCons.Add(CDbl(Me.dgvConsumersRecr.Rows(nRow - 1).Cells(3).Value), nRow.ToString)
+                collambdaConsumer.Add(CDbl(Me.dgvConsumersRecr.Rows(nRow - 1).Cells(3).Value), nRow.ToString)
 
             End If
 
             If Not IsNumeric(Me.dgvConsumersRecr.Rows(nRow - 1).Cells(4).Value) Then
 
-                colVariableCosCons.Add(0, nRow.ToString)
+                colUserMaxNumber.Add(0, nRow.ToString)
 
             Else
 
-                colVariableCosCons.Add(CDbl(Me.dgvConsumersRecr.Rows(nRow - 1).Cells(4).Value), nRow.ToString)
+                colUserMaxNumber.Add(CDbl(Me.dgvConsumersRecr.Rows(nRow - 1).Cells(4).Value), nRow.ToString)
 
             End If
 
             If Not IsNumeric(Me.dgvConsumersRecr.Rows(nRow - 1).Cells(5).Value) Then
 
-                colRatioDisVariableCosCons.Add(0, nRow.ToString)
+                coly_t0.Add(0, nRow.ToString)
 
             Else
 
-                colRatioDisVariableCosCons.Add(CDbl(Me.dgvConsumersRecr.Rows(nRow - 1).Cells(5).Value), nRow.ToString)
+                coly_t0.Add(CDbl(Me.dgvConsumersRecr.Rows(nRow - 1).Cells(5).Value), nRow.ToString)
 
             End If
 
             If Not IsNumeric(Me.dgvConsumersRecr.Rows(nRow - 1).Cells(6).Value) Then
 
-                colRatioPresence.Add(0, nRow.ToString)
+                colr_t0.Add(0, nRow.ToString)
 
             Else
 
-                colRatioPresence.Add(CDbl(Me.dgvConsumersRecr.Rows(nRow - 1).Cells(6).Value), nRow.ToString)
+                colr_t0.Add(CDbl(Me.dgvConsumersRecr.Rows(nRow - 1).Cells(6).Value), nRow.ToString)
 
             End If
 
             If Not IsNumeric(Me.dgvConsumersRecr.Rows(nRow - 1).Cells(7).Value) Then
 
-                colIndexCons.Add(0, nRow.ToString)
+                colpy_t0.Add(0, nRow.ToString)
 
             Else
 
-                colIndexCons.Add(CDbl(Me.dgvConsumersRecr.Rows(nRow - 1).Cells(7).Value), nRow.ToString)
+                colpy_t0.Add(CDbl(Me.dgvConsumersRecr.Rows(nRow - 1).Cells(7).Value), nRow.ToString)
 
             End If
 
         Next
 
-        'Recreational activities
+        'Producers
 
         For nRow = 1 To Me.dgvProducersRecr.RowCount
 
             ' This key counts producer rows, not consumer rows, so the two row counts may differ.
-            colIndexActMPA.Add(nRow.ToString(), nRow.ToString)
+            colIdProducer.Add(nRow.ToString(), nRow.ToString)
 
             If IsNothing(Me.dgvProducersRecr.Rows(nRow - 1).Cells(0).Value) Then
 
-                colNamesProd.Add("Producer" + nRow.ToString(), nRow.ToString)
+                colNameProducer.Add("Producer" + nRow.ToString(), nRow.ToString)
 
             Else
 
                 If Me.dgvProducersRecr.Rows(nRow - 1).Cells(0).Value.Equals("") Then
 
-                    colNamesProd.Add("Producer" + nRow.ToString(), nRow.ToString)
+                    colNameProducer.Add("Producer" + nRow.ToString(), nRow.ToString)
 
                 Else
 
-                    colNamesProd.Add(Me.dgvProducersRecr.Rows(nRow - 1).Cells(0).Value, nRow.ToString)
+                    colNameProducer.Add(Me.dgvProducersRecr.Rows(nRow - 1).Cells(0).Value, nRow.ToString)
 
                 End If
 
@@ -171,134 +171,133 @@ Partial Public Class frmBEAMPA
 
             If Not IsNumeric(Me.dgvProducersRecr.Rows(nRow - 1).Cells(1).Value) Then
 
-                colPriceLandings.Add(0, nRow.ToString)
+                colc1rProducer.Add(0, nRow.ToString)
 
             Else
 
-                colPriceLandings.Add(CDbl(Me.dgvProducersRecr.Rows(nRow - 1).Cells(1).Value), nRow.ToString)
+                colc1rProducer.Add(CDbl(Me.dgvProducersRecr.Rows(nRow - 1).Cells(1).Value), nRow.ToString)
 
             End If
 
             If Not IsNumeric(Me.dgvProducersRecr.Rows(nRow - 1).Cells(2).Value) Then
 
-                colFixedCosProd.Add(0, nRow.ToString)
+                colc21rProducer.Add(0, nRow.ToString)
 
             Else
 
-                colFixedCosProd.Add(CDbl(Me.dgvProducersRecr.Rows(nRow - 1).Cells(2).Value), nRow.ToString)
+                colc21rProducer.Add(CDbl(Me.dgvProducersRecr.Rows(nRow - 1).Cells(2).Value), nRow.ToString)
 
             End If
 
             If Not IsNumeric(Me.dgvProducersRecr.Rows(nRow - 1).Cells(3).Value) Then
 
-                colVariableCosProd.Add(0, nRow.ToString)
+                colc22rProducer.Add(0, nRow.ToString)
 
             Else
 
-                colVariableCosProd.Add(CDbl(Me.dgvProducersRecr.Rows(nRow - 1).Cells(3).Value), nRow.ToString)
+                colc22rProducer.Add(CDbl(Me.dgvProducersRecr.Rows(nRow - 1).Cells(3).Value), nRow.ToString)
 
             End If
 
             If Not IsNumeric(Me.dgvProducersRecr.Rows(nRow - 1).Cells(4).Value) Then
 
-                colRatioFishCosProd.Add(0, nRow.ToString)
+                colc23rProducer.Add(0, nRow.ToString)
 
             Else
 
-                colRatioFishCosProd.Add(CDbl(Me.dgvProducersRecr.Rows(nRow - 1).Cells(4).Value), nRow.ToString)
+                colc23rProducer.Add(CDbl(Me.dgvProducersRecr.Rows(nRow - 1).Cells(4).Value), nRow.ToString)
 
             End If
 
-            ' Total producer cost is fixed + variable + fish-cost ratio for the same row, e.g. 100
-            ' + 40 + 0.2 = 140.2. It must come after those three Adds, because it reads them back
-            ' by key.
-            colCosts.Add(colFixedCosProd(nRow.ToString) + colVariableCosProd(nRow.ToString) + colRatioFishCosProd(nRow.ToString), nRow.ToString)
+            ' c2r is c21r + c22r + c23r for the same row, e.g. 2 + 3 + 5 = 10. It must come after
+            ' those three Adds, because it reads them back by key.
+            colc2rProducer.Add(colc21rProducer(nRow.ToString) + colc22rProducer(nRow.ToString) + colc23rProducer(nRow.ToString), nRow.ToString)
 
             If Not IsNumeric(Me.dgvProducersRecr.Rows(nRow - 1).Cells(5).Value) Then
 
-                colRatioLandCosProd.Add(0, nRow.ToString)
+                colNODProducer.Add(0, nRow.ToString)
 
             Else
 
-                colRatioLandCosProd.Add(CDbl(Me.dgvProducersRecr.Rows(nRow - 1).Cells(5).Value), nRow.ToString)
+                colNODProducer.Add(CDbl(Me.dgvProducersRecr.Rows(nRow - 1).Cells(5).Value), nRow.ToString)
 
             End If
 
             If Not IsNumeric(Me.dgvProducersRecr.Rows(nRow - 1).Cells(6).Value) Then
 
-                colRatioDisVariableCosProd.Add(0, nRow.ToString)
+                colc4rProducer.Add(0, nRow.ToString)
 
             Else
 
-                colRatioDisVariableCosProd.Add(CDbl(Me.dgvProducersRecr.Rows(nRow - 1).Cells(6).Value), nRow.ToString)
+                colc4rProducer.Add(CDbl(Me.dgvProducersRecr.Rows(nRow - 1).Cells(6).Value), nRow.ToString)
 
             End If
 
             If Not IsNumeric(Me.dgvProducersRecr.Rows(nRow - 1).Cells(7).Value) Then
 
-                colIndexProd.Add(0, nRow.ToString)
+                colc5rProducer.Add(0, nRow.ToString)
 
             Else
 
-                colIndexProd.Add(CDbl(Me.dgvProducersRecr.Rows(nRow - 1).Cells(7).Value), nRow.ToString)
+                colc5rProducer.Add(CDbl(Me.dgvProducersRecr.Rows(nRow - 1).Cells(7).Value), nRow.ToString)
 
             End If
 
             If Not IsNumeric(Me.dgvProducersRecr.Rows(nRow - 1).Cells(8).Value) Then
 
-                colRatioFishProd.Add(0, nRow.ToString)
+                colRecCapital.Add(0, nRow.ToString)
 
             Else
 
-                colRatioFishProd.Add(CDbl(Me.dgvProducersRecr.Rows(nRow - 1).Cells(8).Value), nRow.ToString)
+                colRecCapital.Add(CDbl(Me.dgvProducersRecr.Rows(nRow - 1).Cells(8).Value), nRow.ToString)
 
             End If
 
-            ' The cost type is stored as the raw cell value with no numeric check, so it may be
+            ' The main activity is stored as the raw cell value with no numeric check, so it may be
             ' Nothing or text.
-            colTypeCostsActRecr.Add(Me.dgvProducersRecr.Rows(nRow - 1).Cells(9).Value, nRow.ToString)
+            colMainActivity.Add(Me.dgvProducersRecr.Rows(nRow - 1).Cells(9).Value, nRow.ToString)
 
             If Not IsNumeric(Me.dgvProducersRecr.Rows(nRow - 1).Cells(10).Value) Then
 
-                colRatioProduction.Add(0, nRow.ToString)
+                colRevSecondActivities.Add(0, nRow.ToString)
 
             Else
 
-                colRatioProduction.Add(CDbl(Me.dgvProducersRecr.Rows(nRow - 1).Cells(10).Value), nRow.ToString)
+                colRevSecondActivities.Add(CDbl(Me.dgvProducersRecr.Rows(nRow - 1).Cells(10).Value), nRow.ToString)
 
             End If
 
         Next
 
         ' Arguments are positional, so their order has to match fNew's parameter list exactly.
-        moRecreParameters.fNew(colIdActMPA, colNamesActMPA, colCostCons, colPriceLandingCons, colFixedCosCons, colVariableCosCons, colRatioDisVariableCosCons, colRatioPresence, colIndexCons, colIndexActMPA, _
-                              colNamesProd, colPriceLandings, colCosts, colFixedCosProd, colVariableCosProd, colRatioFishCosProd, colRatioLandCosProd, colRatioDisVariableCosProd, colIndexProd, colRatioFishProd, colTypeCostsActRecr, colRatioProduction, mcolInterRecreation)
+        moRecreParameters.fNew(colIdActivity, colNameActivity, colbetaConsumer, colgammaConsumer, collambdaConsumer, colUserMaxNumber, coly_t0, colr_t0, colpy_t0, colIdProducer, _
+                              colNameProducer, colc1rProducer, colc2rProducer, colc21rProducer, colc22rProducer, colc23rProducer, colNODProducer, colc4rProducer, colc5rProducer, colRecCapital, colMainActivity, colRevSecondActivities, mcolInterRecreation)
 
 
         mNewRecrePar = True
 
-        colIdActMPA = Nothing
-        colNamesActMPA = Nothing
-        colCostCons = Nothing
-        colPriceLandingCons = Nothing
-        colFixedCosCons = Nothing
-        colVariableCosCons = Nothing
-        colRatioDisVariableCosCons = Nothing
-        colRatioPresence = Nothing
-        colIndexCons = Nothing
-        colIndexActMPA = Nothing
-        colNamesProd = Nothing
-        colPriceLandings = Nothing
-        colCosts = Nothing
-        colFixedCosProd = Nothing
-        colVariableCosProd = Nothing
-        colRatioFishCosProd = Nothing
-        colRatioLandCosProd = Nothing
-        colRatioDisVariableCosProd = Nothing
-        colIndexProd = Nothing
-        colRatioFishProd = Nothing
-        colTypeCostsActRecr = Nothing
-        colRatioProduction = Nothing
+        colIdActivity = Nothing
+        colNameActivity = Nothing
+        colbetaConsumer = Nothing
+        colgammaConsumer = Nothing
+        collambdaConsumer = Nothing
+        colUserMaxNumber = Nothing
+        coly_t0 = Nothing
+        colr_t0 = Nothing
+        colpy_t0 = Nothing
+        colIdProducer = Nothing
+        colNameProducer = Nothing
+        colc1rProducer = Nothing
+        colc2rProducer = Nothing
+        colc21rProducer = Nothing
+        colc22rProducer = Nothing
+        colc23rProducer = Nothing
+        colNODProducer = Nothing
+        colc4rProducer = Nothing
+        colc5rProducer = Nothing
+        colRecCapital = Nothing
+        colMainActivity = Nothing
+        colRevSecondActivities = Nothing
 
         fActivateRunSimulation()
 
@@ -624,7 +623,7 @@ Partial Public Class frmBEAMPA
     Private Sub btnApplyBioEcoPar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnApplyBioEcoPar.Click
 
         ' The stored interaction collection must already have entries, because it is passed to
-        ' fNew together with the new one.
+        ' fNew together with F0.
         If mcolInterStockFleet.Count = 0 Then
 
             MessageBox.Show("There isn't input data for interaction matrix.", "BEAMPA")
@@ -632,7 +631,7 @@ Partial Public Class frmBEAMPA
 
         End If
         Dim i, j As Integer
-        Dim colInterStockFleet As New Collection
+        Dim colF0 As New Collection
 
         ' Grid rows are stocks and columns are fleets. Keys are 1-based "stock-fleet", e.g. stock
         ' 2 and fleet 3 give "2-3". The grid must be at least as large as both counts.
@@ -642,11 +641,11 @@ Partial Public Class frmBEAMPA
 
                 If Not IsNumeric(Me.dgvBioEcoPar.Rows(i - 1).Cells(j - 1).Value) Then
 
-                    colInterStockFleet.Add(0, i.ToString & "-" & j.ToString)
+                    colF0.Add(0, i.ToString & "-" & j.ToString)
 
                 Else
 
-                    colInterStockFleet.Add(CDbl(Me.dgvBioEcoPar.Rows(i - 1).Cells(j - 1).Value), i.ToString & "-" & j.ToString)
+                    colF0.Add(CDbl(Me.dgvBioEcoPar.Rows(i - 1).Cells(j - 1).Value), i.ToString & "-" & j.ToString)
 
                 End If
 
@@ -657,14 +656,14 @@ Partial Public Class frmBEAMPA
         moBioEcoParameters = Nothing
         moBioEcoParameters = New cBioEcoParameters()
 
-        moBioEcoParameters.fNew(colInterStockFleet, mcolInterStockFleet)
+        moBioEcoParameters.fNew(colF0, mcolInterStockFleet)
         ' This reads fF0 from the object just created, so it has to follow fNew. It also needs the
         ' grid, bio and eco parameters to be set already.
         moBioEcoParameters.fCalculateq0(moBioEcoParameters.fF0, moEcoParameters.fEffort, moBioParameters.fIdStock, moEcoParameters.fIdFleet, moMPAGrid.fnRow, moMPAGrid.fnCol)
 
         mNewBioEcoPar = True
 
-        colInterStockFleet = Nothing
+        colF0 = Nothing
 
         fActivateRunSimulation()
 

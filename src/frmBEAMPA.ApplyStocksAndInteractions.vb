@@ -64,7 +64,6 @@ Partial Public Class frmBEAMPA
                   CType(txtAreaSize.Text, Double), mmatMPAValues, mmatMPAQuality, mmatMPADepth)
         End With
         mNewMPAGrid = True
-        Dim pcolTemp As Collection = Nothing
         btnBioPar.Enabled = True
         fActivateRunSimulation()
         stlInformation.Text = "The apply action for MPA parameters is successfully."
@@ -83,15 +82,15 @@ Partial Public Class frmBEAMPA
             MessageBox.Show("There isn't input data for stocks.", "BEAMPA")
             Exit Sub
         End If
-        Dim pcolTemp As New Collection
+        Dim colStockName As New Collection
         ' Keys are the row positions "1".."n", which fLoadListStockAndStateVar looks up by key.
         For i As Int32 = 1 To dgvValuesBio.RowCount
-            pcolTemp.Add(dgvValuesBio.Rows(i - 1).Cells(0).Value, i.ToString)
+            colStockName.Add(dgvValuesBio.Rows(i - 1).Cells(0).Value, i.ToString)
         Next
         ' The combo list holds three entries per stock, so a count of 3 × stocks (6 for 2 stocks)
         ' keeps the entered initial conditions; any other count discards them. A renamed stock
         ' with the same count keeps its data.
-        If cmbIniConditionsBio.Items.Count = 3 * pcolTemp.Count Then
+        If cmbIniConditionsBio.Items.Count = 3 * colStockName.Count Then
         Else
             Dim matTemp1(,) As Double, matTemp2(,) As Double, matTemp3(,) As Double
             dgvIniConditionsBio.SelectAll()
@@ -117,7 +116,7 @@ Partial Public Class frmBEAMPA
                 mcolW0.Add(matTemp3, i.ToString)
             Next
         End If
-        fLoadListStockAndStateVar(pcolTemp)
+        fLoadListStockAndStateVar(colStockName)
         btnApplyStock.Enabled = False
     End Sub
 
@@ -163,15 +162,15 @@ Partial Public Class frmBEAMPA
                 Exit Sub
             End If
         Next
-        Dim colRegimeSelected As New Collection
+        Dim colIdStock As New Collection
         Dim colNameStock As New Collection
-        Dim colAgeFirst As New Collection, colAgeLast As New Collection
-        Dim colVonBertalanfyK As New Collection, colVonBertalanfyLInf As New Collection, colVonBertalanfyT0 As New Collection
-        Dim colLinearSlopeC As New Collection, colLinearInterceptD As New Collection
+        Dim colvBWinf As New Collection, colvBk As New Collection
+        Dim colRec As New Collection, colwR As New Collection, colM As New Collection
+        Dim colMob As New Collection, colDispersion As New Collection
         ' Each collection is keyed by the row position "1".."n", the same keys used for mcolB0,
         ' mcolR0 and mcolW0.
         For i As Int32 = 1 To CType(dgvValuesBio.RowCount, Int32)
-            colRegimeSelected.Add(i.ToString, i.ToString)
+            colIdStock.Add(i.ToString, i.ToString)
             ' A blank or empty name becomes "Stock" plus the row number, so row 3 gives "Stock3".
             If IsNothing(dgvValuesBio.Rows(i - 1).Cells(0).Value) Then
                 colNameStock.Add("Stock" & i.ToString, i.ToString)
@@ -180,49 +179,49 @@ Partial Public Class frmBEAMPA
             Else
                 colNameStock.Add(dgvValuesBio.Rows(i - 1).Cells(0).Value, i.ToString)
             End If
-            ' Cells 1 to 7 hold first age, last age, K, L infinity, t0, slope C and intercept D.
-            ' Non-numeric input becomes a boxed Integer 0, while valid input is stored as Double.
+            ' Cells 1 to 7 hold Winf, k, Rec, wR, M, mobility and dispersion. Non-numeric input
+            ' becomes a boxed Integer 0, while valid input is stored as Double.
             If Not IsNumeric(dgvValuesBio.Rows(i - 1).Cells(1).Value) Then
-                colAgeFirst.Add(CType(0, Object), i.ToString)
+                colvBWinf.Add(CType(0, Object), i.ToString)
             Else
-                colAgeFirst.Add(CDbl(dgvValuesBio.Rows(i - 1).Cells(1).Value), i.ToString)
+                colvBWinf.Add(CDbl(dgvValuesBio.Rows(i - 1).Cells(1).Value), i.ToString)
             End If
             If Not IsNumeric(dgvValuesBio.Rows(i - 1).Cells(2).Value) Then
-                colAgeLast.Add(CType(0, Object), i.ToString)
+                colvBk.Add(CType(0, Object), i.ToString)
             Else
-                colAgeLast.Add(CDbl(dgvValuesBio.Rows(i - 1).Cells(2).Value), i.ToString)
+                colvBk.Add(CDbl(dgvValuesBio.Rows(i - 1).Cells(2).Value), i.ToString)
             End If
             If Not IsNumeric(dgvValuesBio.Rows(i - 1).Cells(3).Value) Then
-                colVonBertalanfyK.Add(CType(0, Object), i.ToString)
+                colRec.Add(CType(0, Object), i.ToString)
             Else
-                colVonBertalanfyK.Add(CDbl(dgvValuesBio.Rows(i - 1).Cells(3).Value), i.ToString)
+                colRec.Add(CDbl(dgvValuesBio.Rows(i - 1).Cells(3).Value), i.ToString)
             End If
             If Not IsNumeric(dgvValuesBio.Rows(i - 1).Cells(4).Value) Then
-                colVonBertalanfyLInf.Add(CType(0, Object), i.ToString)
+                colwR.Add(CType(0, Object), i.ToString)
             Else
-                colVonBertalanfyLInf.Add(CDbl(dgvValuesBio.Rows(i - 1).Cells(4).Value), i.ToString)
+                colwR.Add(CDbl(dgvValuesBio.Rows(i - 1).Cells(4).Value), i.ToString)
             End If
             If Not IsNumeric(dgvValuesBio.Rows(i - 1).Cells(5).Value) Then
-                colVonBertalanfyT0.Add(CType(0, Object), i.ToString)
+                colM.Add(CType(0, Object), i.ToString)
             Else
-                colVonBertalanfyT0.Add(CDbl(dgvValuesBio.Rows(i - 1).Cells(5).Value), i.ToString)
+                colM.Add(CDbl(dgvValuesBio.Rows(i - 1).Cells(5).Value), i.ToString)
             End If
             If Not IsNumeric(dgvValuesBio.Rows(i - 1).Cells(6).Value) Then
-                colLinearSlopeC.Add(CType(0, Object), i.ToString)
+                colMob.Add(CType(0, Object), i.ToString)
             Else
-                colLinearSlopeC.Add(CDbl(dgvValuesBio.Rows(i - 1).Cells(6).Value), i.ToString)
+                colMob.Add(CDbl(dgvValuesBio.Rows(i - 1).Cells(6).Value), i.ToString)
             End If
             If Not IsNumeric(dgvValuesBio.Rows(i - 1).Cells(7).Value) Then
-                colLinearInterceptD.Add(CType(0, Object), i.ToString)
+                colDispersion.Add(CType(0, Object), i.ToString)
             Else
-                colLinearInterceptD.Add(CDbl(dgvValuesBio.Rows(i - 1).Cells(7).Value), i.ToString)
+                colDispersion.Add(CDbl(dgvValuesBio.Rows(i - 1).Cells(7).Value), i.ToString)
             End If
         Next
         moBioParameters = Nothing
         moBioParameters = New cBioEconomicModel.cBioParameters
         With moBioParameters
-            .fNew(colRegimeSelected, colNameStock, colAgeFirst, colAgeLast, colVonBertalanfyK, colVonBertalanfyLInf, colVonBertalanfyT0, _
-                  colLinearSlopeC, colLinearInterceptD, mcolB0, mcolR0, mcolW0)
+            .fNew(colIdStock, colNameStock, colvBWinf, colvBk, colRec, colwR, colM, _
+                  colMob, colDispersion, mcolB0, mcolR0, mcolW0)
         End With
         mNewBioPar = True
         ' These grids must already have at least as many rows or columns as there are stocks, or
@@ -234,9 +233,9 @@ Partial Public Class frmBEAMPA
             ' Relaton matrix between stocks and regimes
             dgvEcoMatrix.Columns(i - 1).HeaderText = moBioParameters.fNameStock.Item(moBioParameters.fIdStock(i.ToString))
         Next
-        colNameStock = Nothing : colAgeFirst = Nothing : colAgeLast = Nothing
-        colLinearSlopeC = Nothing : colLinearInterceptD = Nothing
-        colVonBertalanfyK = Nothing : colVonBertalanfyLInf = Nothing : colVonBertalanfyT0 = Nothing
+        colNameStock = Nothing : colvBWinf = Nothing : colvBk = Nothing
+        colMob = Nothing : colDispersion = Nothing
+        colRec = Nothing : colwR = Nothing : colM = Nothing
         btnEcoPar.Enabled = True
         fActivateRunSimulation()
         stlInformation.Text = "The apply action for biological parameters is successfully."

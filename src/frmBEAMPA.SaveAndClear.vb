@@ -253,65 +253,65 @@ Partial Public Class frmBEAMPA
         fCtrl2ColBio(colIdStock, colNameStock, colvBWinf, colvBk, colRec, colwR, colM, colMob, colDispersion)
 
         'Economic Parameters
-        Dim colPr As New Collection
-        Dim colAc As New Collection
-        Dim colBWr As New Collection
-        Dim colCr1 As New Collection
-        Dim colCr2 As New Collection
-        Dim colvFk As New Collection
-        Dim colvFc As New Collection
-        Dim colcK As New Collection
-        Dim colqk As New Collection
-        Dim colcF As New Collection
-        Dim colqf As New Collection
-        Dim colIfk As New Collection
-        Dim colId1k As New Collection
-        Dim colId2k As New Collection
-        Dim colAk As New Collection
-        Dim colal As New Collection
-        Dim colAFc As New Collection
-        fCtrl2ColEco(colPr, colAc, colBWr, colCr1, colCr2, colvFk, colvFc, colcK, colqk, colcF, _
-            colqf, colIfk, colId1k, colId2k, colAk, colal, colIdStock, colAFc)
+        Dim colIdFleet As New Collection
+        Dim colNameFleet As New Collection
+        Dim colComTax As New Collection
+        Dim colFuel As New Collection
+        Dim colIce As New Collection
+        Dim colOtherDC As New Collection
+        Dim colPart As New Collection
+        Dim colNHDMax As New Collection
+        Dim colNFDMax As New Collection
+        Dim colCompCosts As New Collection
+        Dim colMaintCosts As New Collection
+        Dim colVarEff As New Collection
+        Dim colCrewSize As New Collection
+        Dim colK As New Collection
+        Dim colCatch2 As New Collection
+        Dim colPrice2 As New Collection
+        Dim colPrice As New Collection
+        fCtrl2ColEco(colIdFleet, colNameFleet, colComTax, colFuel, colIce, colOtherDC, colPart, colNHDMax, colNFDMax, colCompCosts, _
+            colMaintCosts, colVarEff, colCrewSize, colK, colCatch2, colPrice2, colIdStock, colPrice)
 
         'Recreational Parameters
-        Dim colEb As New Collection
-        Dim colIiCB As New Collection
-        Dim colIkCB As New Collection
-        Dim colaf As New Collection
-        Dim colap As New Collection
-        Dim colg As New Collection
-        Dim colxu As New Collection
-        Dim colxp As New Collection
-        Dim colxf As New Collection
-        Dim col_fp As New Collection
-        Dim colId1f As New Collection
-        Dim colId2f As New Collection
+        Dim colIdActivity As New Collection
+        Dim colNameActivity As New Collection
+        Dim colbetaConsumer As New Collection
+        Dim colgammaConsumer As New Collection
+        Dim collambdaConsumer As New Collection
+        Dim colUserMaxNumber As New Collection
+        Dim coly_t0 As New Collection
+        Dim colr_t0 As New Collection
+        Dim colpy_t0 As New Collection
+        Dim colIdProducer As New Collection
+        Dim colNameProducer As New Collection
+        Dim colc1rProducer As New Collection
         Dim colRq As New Collection
-        Dim colCt As New Collection
-        Dim colqtk As New Collection
-        Dim colctk As New Collection
-        Dim colqfk As New Collection
-        Dim colcfk As New Collection
-        Dim colcq1k As New Collection
-        Dim colcq2k As New Collection
-        Dim colNfk As New Collection
-        Dim col1f As New Collection
+        Dim colc21rProducer As New Collection
+        Dim colc22rProducer As New Collection
+        Dim colc23rProducer As New Collection
+        Dim colNODProducer As New Collection
+        Dim colc4rProducer As New Collection
+        Dim colc5rProducer As New Collection
+        Dim colRecCapital As New Collection
+        Dim colMainActivity As New Collection
+        Dim colRevSecondActivities As New Collection
 
-        fCtrl2ColRecreational(colEb, colIiCB, colIkCB, colaf, colap, colg, colxu, colxp, _
-               colxf, col_fp, colId1f, colId2f, colCt, colqtk, colctk, colqfk, _
-               colcfk, colcq1k, colcq2k, colNfk, col1f)
+        fCtrl2ColRecreational(colIdActivity, colNameActivity, colbetaConsumer, colgammaConsumer, collambdaConsumer, colUserMaxNumber, coly_t0, colr_t0, _
+               colpy_t0, colIdProducer, colNameProducer, colc1rProducer, colc21rProducer, colc22rProducer, colc23rProducer, colNODProducer, _
+               colc4rProducer, colc5rProducer, colRecCapital, colMainActivity, colRevSecondActivities)
 
         'Interaction matrix
-        Dim colIiBC As New Collection
-        Dim colIkBC As New Collection
-        Dim colIfC As New Collection
-        ' colPr is passed through fCtrl2ColEco before it reaches fCtrl2ColInteraction and
+        Dim colValuesInter As New Collection
+        Dim colInterStockFleet As New Collection
+        Dim colInterRecreation As New Collection
+        ' colIdFleet is passed through fCtrl2ColEco before it reaches fCtrl2ColInteraction and
         ' fCtrl2ColBioEco, so keep this order.
-        fCtrl2ColInteraction(colPr, colIiBC, colIkBC, colIfC)
+        fCtrl2ColInteraction(colIdFleet, colValuesInter, colInterStockFleet, colInterRecreation)
 
         'Bio - Eco parameters
-        Dim colcB As New Collection
-        fCtrl2ColBioEco(colIdStock, colPr, colcB)
+        Dim colF0 As New Collection
+        fCtrl2ColBioEco(colIdStock, colIdFleet, colF0)
 
         fCtrl2ColGeneral()
 
@@ -320,12 +320,12 @@ Partial Public Class frmBEAMPA
         oDataHandle.fSavePartialInputData(fileInput, mpaType, txtAreaSize.Text, txtRowDim.Text, txtColDim.Text, _
                                     mmatMPAValues, mmatMPAQuality, mmatMPADepth, mcolColorRegimeValues, mcolColorHabitatValues, _
                                     mcolColorDepthValues, colIdStock, colNameStock, colvBWinf, colvBk, colRec, colwR, _
-                                    colM, colMob, colDispersion, mcolB0, mcolR0, mcolW0, colPr, colAc, colBWr, colCr1, colCr2, _
-                                    colvFk, colvFc, colcK, colqk, colcF, colqf, colIfk, colId1k, colId2k, colAk, colal, _
-                                    txtOmega.Text, colAFc, mcolEffort, colEb, colIiCB, colIkCB, colaf, colap, _
-                                    colg, colxu, colxp, colxf, col_fp, colId1f, colId2f, colCt, colqtk, _
-                                    colctk, colqfk, colcfk, colcq1k, colcq2k, colNfk, col1f, _
-                                    cmbRowType.SelectedValue, cmbColumnType.SelectedValue, colIiBC, colIkBC, colIfC, colcB, _
+                                    colM, colMob, colDispersion, mcolB0, mcolR0, mcolW0, colIdFleet, colNameFleet, colComTax, colFuel, colIce, _
+                                    colOtherDC, colPart, colNHDMax, colNFDMax, colCompCosts, colMaintCosts, colVarEff, colCrewSize, colK, colCatch2, colPrice2, _
+                                    txtOmega.Text, colPrice, mcolEffort, colIdActivity, colNameActivity, colbetaConsumer, colgammaConsumer, collambdaConsumer, _
+                                    colUserMaxNumber, coly_t0, colr_t0, colpy_t0, colIdProducer, colNameProducer, colc1rProducer, colc21rProducer, colc22rProducer, _
+                                    colc23rProducer, colNODProducer, colc4rProducer, colc5rProducer, colRecCapital, colMainActivity, colRevSecondActivities, _
+                                    cmbRowType.SelectedValue, cmbColumnType.SelectedValue, colValuesInter, colInterStockFleet, colInterRecreation, colF0, _
                                     txtHorizon.Text, txtStocasticity.Text, txtOppC.Text, txtDisc.Text, txtEffortUnit.Text)
 
         'Release memory
@@ -341,55 +341,55 @@ Partial Public Class frmBEAMPA
         colDispersion = Nothing
 
         'Economic parameters collections
-        colPr = Nothing
-        colAc = Nothing
-        colBWr = Nothing
-        colCr1 = Nothing
-        colCr2 = Nothing
-        colvFk = Nothing
-        colvFc = Nothing
-        colcK = Nothing
-        colqk = Nothing
-        colcF = Nothing
-        colqf = Nothing
-        colIfk = Nothing
-        colId1k = Nothing
-        colId2k = Nothing
-        colAk = Nothing
-        colal = Nothing
-        colAFc = Nothing
+        colIdFleet = Nothing
+        colNameFleet = Nothing
+        colComTax = Nothing
+        colFuel = Nothing
+        colIce = Nothing
+        colOtherDC = Nothing
+        colPart = Nothing
+        colNHDMax = Nothing
+        colNFDMax = Nothing
+        colCompCosts = Nothing
+        colMaintCosts = Nothing
+        colVarEff = Nothing
+        colCrewSize = Nothing
+        colK = Nothing
+        colCatch2 = Nothing
+        colPrice2 = Nothing
+        colPrice = Nothing
 
         'Recreational parameters collections
-        colEb = Nothing
-        colIiCB = Nothing
-        colIkCB = Nothing
-        colaf = Nothing
-        colap = Nothing
-        colg = Nothing
-        colxu = Nothing
-        colxp = Nothing
-        colxf = Nothing
-        col_fp = Nothing
-        colId1f = Nothing
-        colId2f = Nothing
+        colIdActivity = Nothing
+        colNameActivity = Nothing
+        colbetaConsumer = Nothing
+        colgammaConsumer = Nothing
+        collambdaConsumer = Nothing
+        colUserMaxNumber = Nothing
+        coly_t0 = Nothing
+        colr_t0 = Nothing
+        colpy_t0 = Nothing
+        colIdProducer = Nothing
+        colNameProducer = Nothing
+        colc1rProducer = Nothing
         colRq = Nothing
-        colCt = Nothing
-        colqtk = Nothing
-        colctk = Nothing
-        colqfk = Nothing
-        colcfk = Nothing
-        colcq1k = Nothing
-        colcq2k = Nothing
-        colNfk = Nothing
-        col1f = Nothing
+        colc21rProducer = Nothing
+        colc22rProducer = Nothing
+        colc23rProducer = Nothing
+        colNODProducer = Nothing
+        colc4rProducer = Nothing
+        colc5rProducer = Nothing
+        colRecCapital = Nothing
+        colMainActivity = Nothing
+        colRevSecondActivities = Nothing
 
         'Interaction matrix
-        colIiBC = Nothing
-        colIkBC = Nothing
-        colIfC = Nothing
+        colValuesInter = Nothing
+        colInterStockFleet = Nothing
+        colInterRecreation = Nothing
 
         'Bio - Eco parameters
-        colcB = Nothing
+        colF0 = Nothing
 
     End Sub
 #End Region
