@@ -45,18 +45,17 @@ Public Class cBioEcoParameters
   Friend Sub fCalculateq0(ByRef colF0 As Collection, ByRef colE0 As Collection, _
                           ByRef colIdStock As Collection, ByRef colIdFleet As Collection, _
                           ByVal nRow As Integer, ByVal nCol As Integer)
-    ' q is a grid column index here, not catchability.
-    Dim nStock As Integer, nFleet As Integer, r As Integer, q As Integer, dSums As Double
+    Dim nStock As Integer, nFleet As Integer, r As Integer, c As Integer, dSums As Double
     For nStock = 1 To colIdStock.Count
       For nFleet = 1 To colIdFleet.Count
         dSums = 0
         'calculate the denominator
         For r = 0 To nRow - 1
-          For q = 0 To nCol - 1
+          For c = 0 To nCol - 1
             ' colE0 maps a fleet id to an nRow x nCol effort grid. The denominator is that fleet's
             ' total effort over all cells, so it is the same for every stock.
-            dSums = dSums + colE0(colIdFleet(nFleet.ToString))(r, q)
-          Next q
+            dSums = dSums + colE0(colIdFleet(nFleet.ToString))(r, c)
+          Next c
         Next r
         'identify denominator
         If dSums = 0 Then

@@ -911,9 +911,9 @@ Public Class cDataHandle
         Dim enuHabitat As habitatValues
         Dim enuDepth As depthValues
 
-        Dim matIdEntry As Integer(,)
-        Dim matValues As Double(,)
-        Dim matValues2 As Double(,)
+        Dim matMPAValues As Integer(,)
+        Dim matMPAQuality As Double(,)
+        Dim matMPADepth As Double(,)
 
         'DATA MPA
         nRow = CShort(colInputData(N_ROW))
@@ -921,9 +921,9 @@ Public Class cDataHandle
         ' zero-based indices.
         nCol = CShort(colInputData(N_COL))
 
-        ReDim matIdEntry(nRow - 1, nCol - 1)
-        ReDim matValues(nRow - 1, nCol - 1)
-        ReDim matValues2(nRow - 1, nCol - 1)
+        ReDim matMPAValues(nRow - 1, nCol - 1)
+        ReDim matMPAQuality(nRow - 1, nCol - 1)
+        ReDim matMPADepth(nRow - 1, nCol - 1)
 
         For intRow = 1 To nRow
             ' Every grid row needs a VALUES, MPA_QUALITY and MPA_DEPTH line, because a missing key
@@ -931,7 +931,7 @@ Public Class cDataHandle
             strValues = CStr(colInputData(VALUES & intRow.ToString))
             arrValues = strValues.Split(ControlChars.Tab)
             For intValues = 0 To arrValues.Length - 1
-                matIdEntry(intRow - 1, intValues) = CInt(arrValues(intValues))
+                matMPAValues(intRow - 1, intValues) = CInt(arrValues(intValues))
             Next
 
             strValues = CStr(colInputData(MPA_QUALITY & intRow.ToString))
@@ -940,13 +940,13 @@ Public Class cDataHandle
                 ' CDbl parses with the current culture, and the writers format numbers with it
                 ' too. A file therefore reads back correctly only under the same decimal
                 ' separator.
-                matValues(intRow - 1, intValues) = CDbl(arrValues(intValues))
+                matMPAQuality(intRow - 1, intValues) = CDbl(arrValues(intValues))
             Next
 
             strValues = CStr(colInputData(MPA_DEPTH & intRow.ToString))
             arrValues = strValues.Split(ControlChars.Tab)
             For intValues = 0 To arrValues.Length - 1
-                matValues2(intRow - 1, intValues) = CDbl(arrValues(intValues))
+                matMPADepth(intRow - 1, intValues) = CDbl(arrValues(intValues))
             Next
         Next
 
@@ -989,7 +989,7 @@ Public Class cDataHandle
             colColorDepthValues.Add(colInputData(CELL_COLOR_DEPTH & intRow.ToString), intRow.ToString)
         Next
 
-        oMPAGrid.fNew(CShort(colInputData(TYPE_MPA)), enuColor, colColorRegimeValues, colColorHabitatValues, colColorDepthValues, CShort(nRow), CShort(nCol), CDbl(colInputData(AREA_SIZE)), matIdEntry, matValues, matValues2)
+        oMPAGrid.fNew(CShort(colInputData(TYPE_MPA)), enuColor, colColorRegimeValues, colColorHabitatValues, colColorDepthValues, CShort(nRow), CShort(nCol), CDbl(colInputData(AREA_SIZE)), matMPAValues, matMPAQuality, matMPADepth)
         colColorRegimeValues = Nothing
         colColorHabitatValues = Nothing
         colColorDepthValues = Nothing
@@ -1040,18 +1040,18 @@ Public Class cDataHandle
             colMob.Add(CDbl(arrValues(6)), intRow.ToString)
             colDispersion.Add(CDbl(arrValues(7)), intRow.ToString)
 
-            Dim colMatDouble2 As Double(,)
-            Dim colMatDouble3 As Double(,)
-            Dim colMatDouble4 As Double(,)
+            Dim matB0 As Double(,)
+            Dim matR0 As Double(,)
+            Dim matW0 As Double(,)
 
             Dim i_Index As Integer
 
             ' A fresh array is made for every stock. Reusing one would leave every entry of colB0,
             ' colR0 and colW0 pointing at the same matrix. The string minus 1 is evaluated as a
             ' number, so N_ROW "10" gives an upper bound of 9.
-            colMatDouble2 = New Double(CInt(colInputData(N_ROW) - 1), CInt(colInputData(N_COL) - 1)) {}
-            colMatDouble3 = New Double(CInt(colInputData(N_ROW) - 1), CInt(colInputData(N_COL) - 1)) {}
-            colMatDouble4 = New Double(CInt(colInputData(N_ROW) - 1), CInt(colInputData(N_COL) - 1)) {}
+            matB0 = New Double(CInt(colInputData(N_ROW) - 1), CInt(colInputData(N_COL) - 1)) {}
+            matR0 = New Double(CInt(colInputData(N_ROW) - 1), CInt(colInputData(N_COL) - 1)) {}
+            matW0 = New Double(CInt(colInputData(N_ROW) - 1), CInt(colInputData(N_COL) - 1)) {}
             ' Rows with no B0, R0 or W0 line stay all zero. A matrix is still added for the stock,
             ' so a later save writes every row.
             For k = 1 To CInt(colInputData(N_ROW))
@@ -1061,28 +1061,28 @@ Public Class cDataHandle
                     ' A row with more tab fields than N_COL throws IndexOutOfRangeException. A row
                     ' with fewer leaves the remaining cells at zero.
                     For i_Index = 0 To arrValues.Length - 1
-                        colMatDouble2(k - 1, i_Index) = CDbl(arrValues(i_Index))
+                        matB0(k - 1, i_Index) = CDbl(arrValues(i_Index))
                     Next
                 End If
                 If colInputData.Contains(STOCK_R0 & intRow.ToString & "-" & k.ToString) Then
                     strValues = CStr(colInputData(STOCK_R0 & intRow.ToString & "-" & k.ToString))
                     arrValues = strValues.Split(ControlChars.Tab)
                     For i_Index = 0 To arrValues.Length - 1
-                        colMatDouble3(k - 1, i_Index) = CDbl(arrValues(i_Index))
+                        matR0(k - 1, i_Index) = CDbl(arrValues(i_Index))
                     Next
                 End If
                 If colInputData.Contains(STOCK_W0 & intRow.ToString & "-" & k.ToString) Then
                     strValues = CStr(colInputData(STOCK_W0 & intRow.ToString & "-" & k.ToString))
                     arrValues = strValues.Split(ControlChars.Tab)
                     For i_Index = 0 To arrValues.Length - 1
-                        colMatDouble4(k - 1, i_Index) = CDbl(arrValues(i_Index))
+                        matW0(k - 1, i_Index) = CDbl(arrValues(i_Index))
                     Next
                 End If
             Next
 
-            colB0.Add(colMatDouble2, intRow.ToString)
-            colR0.Add(colMatDouble3, intRow.ToString)
-            colW0.Add(colMatDouble4, intRow.ToString)
+            colB0.Add(matB0, intRow.ToString)
+            colR0.Add(matR0, intRow.ToString)
+            colW0.Add(matW0, intRow.ToString)
         Next
 
         oBioParameters.fNew(colIdStock, colNameStock, colvBWinf, colvBk, colRec, colwR, colM, colMob, colDispersion, colB0, colR0, colW0)

@@ -64,14 +64,14 @@ Public Class cEconomic
 
             Dim valueMPA As Integer 'Obtention of the number of valid cells in MPA
 
-            Dim counterCell As Integer
+            Dim counterRow As Integer
             Dim counterCol As Integer
             Dim counterValid As Integer
 
             counterValid = 0
-            For counterCell = 0 To moMPAGrid.fnRow - 1
+            For counterRow = 0 To moMPAGrid.fnRow - 1
                 For counterCol = 0 To moMPAGrid.fnCol - 1
-                    valueMPA = CInt(moMPAGrid.fMPAValues(counterCell, counterCol))
+                    valueMPA = CInt(moMPAGrid.fMPAValues(counterRow, counterCol))
                     ' Every cell's MPA value must be a regime key in oInterFleet, otherwise Item
                     ' throws. An interaction of 0 closes the cell to the fleet.
                     If oInterFleet.Item(CStr(valueMPA)) = 0 Then Continue For
@@ -87,13 +87,13 @@ Public Class cEconomic
             ' open cells gives 3 per cell. At least one cell must be open to the fleet for this
             ' division.
             actualCatch2 = moEcoParameters.fCatch2.Item(sIdFleet) / counterValid
-            For counterCell = 0 To moMPAGrid.fnRow - 1
+            For counterRow = 0 To moMPAGrid.fnRow - 1
                 For counterCol = 0 To moMPAGrid.fnCol - 1
-                    valueMPA = CInt(moMPAGrid.fMPAValues(counterCell, counterCol))
+                    valueMPA = CInt(moMPAGrid.fMPAValues(counterRow, counterCol))
                     If oInterFleet.Item(CStr(valueMPA)) = 0 Then
-                        dCatch2(counterCell, counterCol) = 0
+                        dCatch2(counterRow, counterCol) = 0
                     Else
-                        dCatch2(counterCell, counterCol) = actualCatch2
+                        dCatch2(counterRow, counterCol) = actualCatch2
                     End If
                 Next
             Next
@@ -132,19 +132,19 @@ Public Class cEconomic
             Co6 = oFleet.fCo6 / counterValid
 
 
-            For counterCell = 0 To moMPAGrid.fnRow - 1
+            For counterRow = 0 To moMPAGrid.fnRow - 1
                 For counterCol = 0 To moMPAGrid.fnCol - 1
-                    valueMPA = CInt(moMPAGrid.fMPAValues(counterCell, counterCol))
+                    valueMPA = CInt(moMPAGrid.fMPAValues(counterRow, counterCol))
                     If oInterFleet.Item(CStr(valueMPA)) = 0 Then
-                        dCo3(counterCell, counterCol) = 0
-                        dCo4(counterCell, counterCol) = 0
-                        dCo5(counterCell, counterCol) = 0
-                        dCo6(counterCell, counterCol) = 0
+                        dCo3(counterRow, counterCol) = 0
+                        dCo4(counterRow, counterCol) = 0
+                        dCo5(counterRow, counterCol) = 0
+                        dCo6(counterRow, counterCol) = 0
                     Else
-                        dCo3(counterCell, counterCol) = Co3
-                        dCo4(counterCell, counterCol) = Co4
-                        dCo5(counterCell, counterCol) = Co5
-                        dCo6(counterCell, counterCol) = Co6
+                        dCo3(counterRow, counterCol) = Co3
+                        dCo4(counterRow, counterCol) = Co4
+                        dCo5(counterRow, counterCol) = Co5
+                        dCo6(counterRow, counterCol) = Co6
                     End If
                 Next
             Next

@@ -390,7 +390,7 @@ Public Class cFleet
             fRedistributeEffort = E
         Else
             Dim indexN As Integer, indexM As Integer
-            Dim three As Double, ours As Double
+            Dim theirs As Double, ours As Double
             Dim sizeI As Integer, sizeJ As Integer
             sizeI = mnRow - 1
             sizeJ = mnCol - 1
@@ -408,20 +408,20 @@ Public Class cFleet
             ' to the nine-type one.
             If redistributionType = ALG_FIVE_TYPE_CELLS Then
 
-                ' Example: omega 0.7 gives ours 0.7 and three 0.3.
-                three = 1 - omega
+                ' Example: omega 0.7 gives ours 0.7 and theirs 0.3.
+                theirs = 1 - omega
                 ours = omega
                 Dim moRedistribEffort(sizeI, sizeJ) As Double
-                fRedistribution(ours, three, E, convertMPATypestoIntegers, moRedistribEffort)
+                fRedistribution(ours, theirs, E, convertMPATypestoIntegers, moRedistribEffort)
 
                 fRedistributeEffort = moRedistribEffort
 
             Else
-                three = 1 - omega
+                theirs = 1 - omega
                 ours = omega
 
                 Dim moRedistribEffort(sizeI, sizeJ) As Double
-                fRedistributionNineTypeCells(ours, three, E, convertMPATypestoIntegers, moRedistribEffort)
+                fRedistributionNineTypeCells(ours, theirs, E, convertMPATypestoIntegers, moRedistribEffort)
 
                 fRedistributeEffort = moRedistribEffort
 

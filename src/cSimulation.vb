@@ -64,7 +64,7 @@ Public Class cSimulation
         Dim idStock As String
         Dim idFleet As String
 
-        Dim fpi As Double
+        Dim actualCatch2 As Double
 
         Dim r As Integer, k As Integer
         Dim idProducer As String
@@ -302,7 +302,7 @@ Public Class cSimulation
             ' The fleet's fCatch2 is split evenly over its open cells, so 120 over m = 40 gives 3
             ' per cell. If m is 0, every cell takes the 0 branch and this quotient is never
             ' stored.
-            fpi = Me.moEcoParameters.fCatch2(idFleet) / m
+            actualCatch2 = Me.moEcoParameters.fCatch2(idFleet) / m
 
             For j = 0 To Me.moMPAGrid.fnRow - 1
                 For n = 0 To Me.moMPAGrid.fnCol - 1
@@ -310,7 +310,7 @@ Public Class cSimulation
                     If colInterFleet(r.ToString()) = 0 Then
                         matAuxY2(j, n) = 0
                     Else
-                        matAuxY2(j, n) = fpi
+                        matAuxY2(j, n) = actualCatch2
                     End If
                 Next
             Next
@@ -348,14 +348,14 @@ Public Class cSimulation
 
             '---------------------------------------------------------------------------
             ' calcula co
-            Dim matAuxCo1(0 To Me.moMPAGrid.fnRow - 1, 0 To Me.moMPAGrid.fnCol - 1) As Double
-            Dim matAuxCo2(0 To Me.moMPAGrid.fnRow - 1, 0 To Me.moMPAGrid.fnCol - 1) As Double
             Dim matAuxCo3(0 To Me.moMPAGrid.fnRow - 1, 0 To Me.moMPAGrid.fnCol - 1) As Double
             Dim matAuxCo4(0 To Me.moMPAGrid.fnRow - 1, 0 To Me.moMPAGrid.fnCol - 1) As Double
+            Dim matAuxCo5(0 To Me.moMPAGrid.fnRow - 1, 0 To Me.moMPAGrid.fnCol - 1) As Double
+            Dim matAuxCo6(0 To Me.moMPAGrid.fnRow - 1, 0 To Me.moMPAGrid.fnCol - 1) As Double
 
             ' The fleet-level costs Co3 to Co6 are each spread evenly over the open cells, so Co4
             ' = 1000 with m = 40 gives 25 per cell.
-            fpi = oFleet.fCo3 / m
+            Dim coAuxCo3 As Double = oFleet.fCo3 / m
             Dim coAuxCo4 As Double = oFleet.fCo4 / m
             Dim coAuxCo5 As Double = oFleet.fCo5 / m
             Dim coAuxCo6 As Double = oFleet.fCo6 / m
@@ -364,24 +364,22 @@ Public Class cSimulation
                 For n = 0 To Me.moMPAGrid.fnCol - 1
                     r = Me.moMPAGrid.fMPAValues(j, n)
                     If colInterFleet(r.ToString()) = 0 Then
-                        matAuxCo1(j, n) = 0
-                        matAuxCo2(j, n) = 0
                         matAuxCo3(j, n) = 0
                         matAuxCo4(j, n) = 0
+                        matAuxCo5(j, n) = 0
+                        matAuxCo6(j, n) = 0
                     Else
-                        ' The grids are shifted by two: matAuxCo1 to matAuxCo4 hold the shares of
-                        ' Co3, Co4, Co5 and Co6 respectively.
-                        matAuxCo1(j, n) = fpi
-                        matAuxCo2(j, n) = coAuxCo4
-                        matAuxCo3(j, n) = coAuxCo5
-                        matAuxCo4(j, n) = coAuxCo6
+                        matAuxCo3(j, n) = coAuxCo3
+                        matAuxCo4(j, n) = coAuxCo4
+                        matAuxCo5(j, n) = coAuxCo5
+                        matAuxCo6(j, n) = coAuxCo6
                     End If
                 Next
             Next
 
             ' Co1 and Co2 are passed at fleet level, while the other four costs go in as per-cell
             ' grids.
-            oFleet.fCalculateCo(oFleet.fCo1, oFleet.fCo2, matAuxCo1, matAuxCo2, matAuxCo3, matAuxCo4)
+            oFleet.fCalculateCo(oFleet.fCo1, oFleet.fCo2, matAuxCo3, matAuxCo4, matAuxCo5, matAuxCo6)
 
             '---------------------------------------------------------------------------
             ' calcula pro
@@ -414,16 +412,16 @@ Public Class cSimulation
         ' fill recreations object in economic (initial condition)
         '------------------------------------------------------------------------------
 
-        Dim iProducer As Integer
+        Dim nActivities As Integer, nProducers As Integer
         Dim oRecreation As cRecreation
         Dim aux As String
 
-        ' Activities take fRecreations slots 0 to iProducer - 1 as type 0. The second loop fills
-        ' slots iProducer to iProducer + r - 1 as type 1.
-        iProducer = Me.moRecreParameters.fIdActivity.Count
-        r = Me.moRecreParameters.fIdProducer.Count
+        ' Activities take fRecreations slots 0 to nActivities - 1 as type 0. The second loop fills
+        ' slots nActivities to nActivities + nProducers - 1 as type 1.
+        nActivities = Me.moRecreParameters.fIdActivity.Count
+        nProducers = Me.moRecreParameters.fIdProducer.Count
 
-        For j = 0 To iProducer - 1
+        For j = 0 To nActivities - 1
 
             aux = Me.moRecreParameters.fIdActivity(j + 1).ToString
 
@@ -446,11 +444,11 @@ Public Class cSimulation
         ' fill recreations object in economic (initial condition)
         '------------------------------------------------------------------------------
 
-        For j = iProducer To iProducer + r - 1
+        For j = nActivities To nActivities + nProducers - 1
 
             ' Producer ids are read from position 1 on, as fCalculateRecreationVars places them
             ' after the activities.
-            idProducer = Me.moRecreParameters.fIdProducer(j - iProducer + 1).ToString
+            idProducer = Me.moRecreParameters.fIdProducer(j - nActivities + 1).ToString
             oRecreation = New cRecreation
             oRecreation.fNew(1, idProducer)
 
