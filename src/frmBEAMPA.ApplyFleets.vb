@@ -357,42 +357,42 @@ Partial Public Class frmBEAMPA
     ''' <remarks></remarks>
     Private Sub fIniInteractionMatrix()
 
-        Dim idFleet1 As Integer
-        Dim idFleet2 As Integer
-        Dim idStock As Integer
-        Dim nameOption As regimeValues
+        Dim nFleet As Integer
+        Dim nRow As Integer
+        Dim nRegime As Integer
+        Dim regime As regimeValues
 
         ' Only the FLEETS layout builds the matrix. Any other selection removes every column.
         Select Case cmbColumnType.SelectedValue
             Case entities.FLEETS
                 'It fills column header with fleet names
-                For idFleet1 = 0 To dgvValuesEco.RowCount - 1
+                For nFleet = 0 To dgvValuesEco.RowCount - 1
                     ' dgvInterMatrix must already have at least one column per fleet.
-                    dgvInterMatrix.Columns(idFleet1).HeaderText = CStr(dgvValuesEco.Rows(idFleet1).Cells(0).Value)
+                    dgvInterMatrix.Columns(nFleet).HeaderText = CStr(dgvValuesEco.Rows(nFleet).Cells(0).Value)
                 Next
                 dgvInterMatrix.AutoResizeColumns()
 
                 ' One row per regimeValues member. GetUpperBound is the last index, so an enum
                 ' with 4 members gives 3 + 1 = 4 rows.
-                dgvInterMatrix.RowCount = System.Enum.GetValues(nameOption.GetType).GetUpperBound(0) + 1
+                dgvInterMatrix.RowCount = System.Enum.GetValues(regime.GetType).GetUpperBound(0) + 1
 
-                idFleet1 = 0
-                ' Members come in enum value order, and idFleet1 counts rows in step with them.
-                For Each idFleet2 In System.Enum.GetValues(nameOption.GetType)
-                    dgvInterMatrix.Rows(idFleet1).HeaderCell.Value = System.Enum.GetName(nameOption.GetType, idFleet2)
+                nRow = 0
+                ' Members come in enum value order, and nRow counts rows in step with them.
+                For Each nRegime In System.Enum.GetValues(regime.GetType)
+                    dgvInterMatrix.Rows(nRow).HeaderCell.Value = System.Enum.GetName(regime.GetType, nRegime)
                     ' The rows for enum values -1 and 0 are set to 0 and locked grey, so the user
                     ' cannot mark an interaction there.
-                    If idFleet2 = -1 Or idFleet2 = 0 Then
+                    If nRegime = -1 Or nRegime = 0 Then
                         ' al principio o al final es igual a cero
-                        For idStock = 0 To dgvInterMatrix.ColumnCount - 1
+                        For nFleet = 0 To dgvInterMatrix.ColumnCount - 1
                             ' Writing these cells also raises CellValueChanged. The 0 passes that
                             ' check because "0" is compared loosely with 0.
-                            dgvInterMatrix.Rows(idFleet1).Cells(idStock).Value = 0
-                            dgvInterMatrix.Rows(idFleet1).Cells(idStock).Style.BackColor = Color.LightGray
-                            dgvInterMatrix.Rows(idFleet1).Cells(idStock).ReadOnly = True
+                            dgvInterMatrix.Rows(nRow).Cells(nFleet).Value = 0
+                            dgvInterMatrix.Rows(nRow).Cells(nFleet).Style.BackColor = Color.LightGray
+                            dgvInterMatrix.Rows(nRow).Cells(nFleet).ReadOnly = True
                         Next
                     End If
-                    idFleet1 = idFleet1 + 1
+                    nRow = nRow + 1
                 Next
             Case Else
                 dgvInterMatrix.ColumnCount = 0

@@ -22,16 +22,14 @@ Partial Public Class frmBEAMPA
         Dim lIdProducer As String
         Dim ln As Int32
         Dim lm As Int32
-        Dim lI As Int32
-        Dim lR As Int32
+        Dim lnStocks As Int32
+        Dim lnFleets As Int32
         Dim lnActivity As Int32
         Dim lnProducer As Int32
 
 
-        ' lI is the number of stocks and lR the number of fleets. Both grids use these counts, as
-        ' stock rows and fleet columns.
-        lI = moBioParameters.fIdStock.Count
-        lR = moEcoParameters.fIdFleet.Count
+        lnStocks = moBioParameters.fIdStock.Count
+        lnFleets = moEcoParameters.fIdFleet.Count
 
         Me.cmbRowType.Text = CStr([Enum].GetName(lTypeMPA.GetType, moInterMatrix.frowType))
         Me.cmbColumnType.Text = CStr([Enum].GetName(lEntity.GetType, moInterMatrix.fcolumnType))
@@ -39,8 +37,8 @@ Partial Public Class frmBEAMPA
         Select Case moInterMatrix.fcolumnType
             'Inside fleet
             Case entities.FLEETS
-                Me.dgvInterMatrix.ColumnCount = lR 'Como son conjuntos exogénos se utiliza el número que aparece en la parametrización
-                For ln = 1 To lR
+                Me.dgvInterMatrix.ColumnCount = lnFleets 'Como son conjuntos exogénos se utiliza el número que aparece en la parametrización
+                For ln = 1 To lnFleets
                     Me.dgvInterMatrix.Columns(ln - 1).HeaderText = CStr(moEcoParameters.fNameFleet(ln.ToString))
                 Next ln
                 ' There is one row for each value of regimeValues.
@@ -55,7 +53,7 @@ Partial Public Class frmBEAMPA
 
                     If moInterMatrix.fcolValuesInter.Count <> 0 Then 'En caso de que hubiese un tipo de matriz de interacción creada por el usuario y luego se cambie se evita el error de búsqueda en el diccionario
 
-                        For lm = 0 To lR - 1
+                        For lm = 0 To lnFleets - 1
                             ' Regimes -1 and 0 are fixed at 0, grey and read-only. Only the other
                             ' regimes read a stored value from fcolValuesInter.
                             If ln = -1 Or ln = 0 Then
@@ -78,8 +76,8 @@ Partial Public Class frmBEAMPA
 
                 'Stock
             Case entities.STOCK
-                Me.dgvInterMatrix.ColumnCount = lI
-                For ln = 1 To lI
+                Me.dgvInterMatrix.ColumnCount = lnStocks
+                For ln = 1 To lnStocks
                     Me.dgvInterMatrix.Columns(ln - 1).HeaderText = CStr(moBioParameters.fNameStock(ln.ToString))
                 Next ln
                 'Others
@@ -94,20 +92,20 @@ Partial Public Class frmBEAMPA
             dgvInterMatrix.Columns(ln).SortMode = DataGridViewColumnSortMode.NotSortable
         Next ln
 
-        Me.dgvInterStockFleet.RowCount = lI
-        Me.dgvInterStockFleet.ColumnCount = lR
+        Me.dgvInterStockFleet.RowCount = lnStocks
+        Me.dgvInterStockFleet.ColumnCount = lnFleets
         ' Sorting is off because CellValueChanged maps a cell to dgvBioEcoPar by its row and
         ' column index.
         For ln = 0 To Me.dgvInterStockFleet.ColumnCount - 1
             Me.dgvInterStockFleet.Columns(ln).SortMode = DataGridViewColumnSortMode.NotSortable
         Next ln
 
-        For ln = 1 To lI
+        For ln = 1 To lnStocks
             lIdStock = moBioParameters.fIdStock(ln.ToString)
-            If Me.dgvInterStockFleet.RowCount = 0 Then Me.dgvInterStockFleet.RowCount = lI
+            If Me.dgvInterStockFleet.RowCount = 0 Then Me.dgvInterStockFleet.RowCount = lnStocks
             Me.dgvInterStockFleet.Rows(ln - 1).HeaderCell.Value = moBioParameters.fNameStock(lIdStock)
 
-            For lm = 1 To lR
+            For lm = 1 To lnFleets
                 lIdfleet = moEcoParameters.fIdFleet(lm.ToString)
                 Me.dgvInterStockFleet.Columns(lm - 1).HeaderText = CStr(moEcoParameters.fNameFleet(lIdfleet))
                 ' A pair with no stored value leaves its cell as it is.
@@ -248,36 +246,33 @@ Partial Public Class frmBEAMPA
         Dim lA As Int32
         Dim lR As Int32
 
-        Dim lnrowBio As Int32
-        Dim lnrowEco As Int32
-        Dim lnrowStFleet As Int32
-        Dim lnrowObjetive As Int32
-        Dim lnrowEconomic As Int32
-        Dim lnrowRecre1 As Int32
-        Dim lnrowRecre2 As Int32
-        Dim lnrowRecre3 As Int32
+        Dim lnrowFirst As Int32
+        Dim lnrowSecond As Int32
+        Dim lnrowThird As Int32
+        Dim lnrowFourth As Int32
 
-        Dim lColRow As Int32
-        Dim lColCol As Int32
+        Dim lnRows As Int32
+        Dim lnCols As Int32
         Dim lYear As Int32
         Dim row As Int32
         Dim col As Int32
 
         Dim lInStockFleet As Int32
 
-        Dim lnStockFleet As Int32
-        Dim lnActywites As Int32
+        Dim lnStocks As Int32
+        Dim lnFleets As Int32
+        Dim lnActivities As Int32
         Dim lnProducers As Int32
 
 
         ' The chosen year is used directly as the index into moBiologics, moBioEcos and
         ' moEconomics. CInt throws if the text is not a number.
         lYear = CInt(Me.cmbTime.Text)
-        lColRow = moMPAGrid.fnRow
-        lColCol = moMPAGrid.fnCol
+        lnRows = moMPAGrid.fnRow
+        lnCols = moMPAGrid.fnCol
 
         ' Nothing for an Int32 is 0, so this catches a map with no rows or no columns.
-        If lColRow = Nothing Or lColCol = Nothing Then
+        If lnRows = Nothing Or lnCols = Nothing Then
             MsgBox("There isn't output data", MsgBoxStyle.OkOnly, "BEAMPA") 'No debería de poder llamarse a esta sub porque el botón se activa desde el CmbTime que está vacio
             Exit Sub
         End If
@@ -287,36 +282,36 @@ Partial Public Class frmBEAMPA
         Me.dgvTable.ColumnCount = Nothing
         Me.dgvTable.RowCount = 1
         'Combo columns
-        Me.dgvTable.ColumnCount = lColCol
+        Me.dgvTable.ColumnCount = lnCols
 
-        lnStockFleet = moBioParameters.fIdStock.Count
-        lnActywites = moEcoParameters.fIdFleet.Count
+        lnStocks = moBioParameters.fIdStock.Count
+        lnFleets = moEcoParameters.fIdFleet.Count
 
         Select Case cmbTypeOfData.SelectedValue
             Case outputData.BIOLOGICAL
-                dgvTable.RowCount = 4 * lColRow * lnStockFleet
+                dgvTable.RowCount = 4 * lnRows * lnStocks
 
-                For lStock = 0 To lnStockFleet - 1
-                    ' Each stock takes a block of 4 * lColRow rows: B, then R, then S, then W,
-                    ' each lColRow rows tall. With lColRow = 5, the second stock (lStock = 1)
+                For lStock = 0 To lnStocks - 1
+                    ' Each stock takes a block of 4 * lnRows rows: B, then R, then S, then W,
+                    ' each lnRows rows tall. With lnRows = 5, the second stock (lStock = 1)
                     ' starts B at row 20, R at 25, S at 30 and W at 35.
-                    lnrowBio = lStock * lColRow * 4
-                    lnrowEco = lColRow + lStock * lColRow * 4
-                    lnrowStFleet = 2 * lColRow + lStock * lColRow * 4
-                    lnrowObjetive = 3 * lColRow + lStock * lColRow * 4
+                    lnrowFirst = lStock * lnRows * 4
+                    lnrowSecond = lnRows + lStock * lnRows * 4
+                    lnrowThird = 2 * lnRows + lStock * lnRows * 4
+                    lnrowFourth = 3 * lnRows + lStock * lnRows * 4
 
                     lIdStock = CStr(moBioParameters.fNameStock(moBiologics(lYear).foStocks(lStock).fIdStock))
 
-                    Me.dgvTable.Rows(lnrowBio).HeaderCell.Value = lIdStock & " " & modDeclare.STOCK_B0
-                    Me.dgvTable.Rows(lnrowEco).HeaderCell.Value = lIdStock & " " & modDeclare.STOCK_R0
-                    Me.dgvTable.Rows(lnrowStFleet).HeaderCell.Value = lIdStock & " " & modDeclare.STOCK_S
-                    Me.dgvTable.Rows(lnrowObjetive).HeaderCell.Value = lIdStock & " " & modDeclare.STOCK_W0
-                    For row = 0 To lColRow - 1
-                        For col = 0 To lColCol - 1
-                            Me.dgvTable.Rows(row + lnrowBio).Cells(col).Value = Format(moBiologics(lYear).foStocks(lStock).fB(row, col), "#0.####")
-                            Me.dgvTable.Rows(row + lnrowEco).Cells(col).Value = Format(moBiologics(lYear).foStocks(lStock).fR(row, col), "#0.####")
-                            Me.dgvTable.Rows(row + lnrowStFleet).Cells(col).Value = Format(moBiologics(lYear).foStocks(lStock).fS(row, col), "#0.####")
-                            Me.dgvTable.Rows(row + lnrowObjetive).Cells(col).Value = Format(moBiologics(lYear).foStocks(lStock).fW(row, col), "#0.####")
+                    Me.dgvTable.Rows(lnrowFirst).HeaderCell.Value = lIdStock & " " & modDeclare.STOCK_B0
+                    Me.dgvTable.Rows(lnrowSecond).HeaderCell.Value = lIdStock & " " & modDeclare.STOCK_R0
+                    Me.dgvTable.Rows(lnrowThird).HeaderCell.Value = lIdStock & " " & modDeclare.STOCK_S
+                    Me.dgvTable.Rows(lnrowFourth).HeaderCell.Value = lIdStock & " " & modDeclare.STOCK_W0
+                    For row = 0 To lnRows - 1
+                        For col = 0 To lnCols - 1
+                            Me.dgvTable.Rows(row + lnrowFirst).Cells(col).Value = Format(moBiologics(lYear).foStocks(lStock).fB(row, col), "#0.####")
+                            Me.dgvTable.Rows(row + lnrowSecond).Cells(col).Value = Format(moBiologics(lYear).foStocks(lStock).fR(row, col), "#0.####")
+                            Me.dgvTable.Rows(row + lnrowThird).Cells(col).Value = Format(moBiologics(lYear).foStocks(lStock).fS(row, col), "#0.####")
+                            Me.dgvTable.Rows(row + lnrowFourth).Cells(col).Value = Format(moBiologics(lYear).foStocks(lStock).fW(row, col), "#0.####")
                         Next col
                     Next row
                 Next lStock
@@ -325,43 +320,43 @@ Partial Public Class frmBEAMPA
                 ' This first pass counts the stock-fleet pairs present for this year so the grid
                 ' can be sized. Pairs left as Nothing get no block.
                 lInStockFleet = 0
-                For lStock = 0 To lnStockFleet - 1
-                    For lFleet = 0 To lnActywites - 1
+                For lStock = 0 To lnStocks - 1
+                    For lFleet = 0 To lnFleets - 1
                         If Not IsNothing(moBioEcos(lYear).fStockFleets(lStock, lFleet)) Then
                             lInStockFleet = lInStockFleet + 1
                         End If
                     Next lFleet
                 Next lStock
 
-                dgvTable.RowCount = 4 * lColRow * lInStockFleet
+                dgvTable.RowCount = 4 * lnRows * lInStockFleet
                 ' The counter is reset so the second pass packs the present pairs into consecutive
                 ' blocks, in stock order and then fleet order.
                 lInStockFleet = 0
 
-                For lStock = 0 To lnStockFleet - 1
-                    For lFleet = 0 To lnActywites - 1
+                For lStock = 0 To lnStocks - 1
+                    For lFleet = 0 To lnFleets - 1
                         If Not IsNothing(moBioEcos(lYear).fStockFleets(lStock, lFleet)) Then
                             lIdStock = moBioParameters.fNameStock(moBioEcos(lYear).fStockFleets(lStock, lFleet).fIdStock)
                             lIdfleet = moEcoParameters.fNameFleet(moBioEcos(lYear).fStockFleets(lStock, lFleet).fIdFleet)
 
-                            lnrowBio = lInStockFleet * lColRow * 4
-                            lnrowEco = lColRow + lInStockFleet * lColRow * 4
-                            lnrowStFleet = 2 * lColRow + lInStockFleet * lColRow * 4
-                            lnrowObjetive = 3 * lColRow + lInStockFleet * lColRow * 4
+                            lnrowFirst = lInStockFleet * lnRows * 4
+                            lnrowSecond = lnRows + lInStockFleet * lnRows * 4
+                            lnrowThird = 2 * lnRows + lInStockFleet * lnRows * 4
+                            lnrowFourth = 3 * lnRows + lInStockFleet * lnRows * 4
 
-                            Me.dgvTable.Rows(lnrowBio).HeaderCell.Value = lIdStock & "-" & lIdfleet & " " & modDeclare.F
-                            Me.dgvTable.Rows(lnrowEco).HeaderCell.Value = lIdStock & "-" & lIdfleet & " " & modDeclare.H
-                            Me.dgvTable.Rows(lnrowStFleet).HeaderCell.Value = lIdStock & "-" & lIdfleet & " " & modDeclare.C
-                            Me.dgvTable.Rows(lnrowObjetive).HeaderCell.Value = lIdStock & "-" & lIdfleet & " " & modDeclare.Y1
+                            Me.dgvTable.Rows(lnrowFirst).HeaderCell.Value = lIdStock & "-" & lIdfleet & " " & modDeclare.F
+                            Me.dgvTable.Rows(lnrowSecond).HeaderCell.Value = lIdStock & "-" & lIdfleet & " " & modDeclare.H
+                            Me.dgvTable.Rows(lnrowThird).HeaderCell.Value = lIdStock & "-" & lIdfleet & " " & modDeclare.C
+                            Me.dgvTable.Rows(lnrowFourth).HeaderCell.Value = lIdStock & "-" & lIdfleet & " " & modDeclare.Y1
 
-                            For row = 0 To lColRow - 1
-                                For col = 0 To lColCol - 1
-                                    Me.dgvTable.Rows(row + lnrowBio).Cells(col).Value = Format(moBioEcos(lYear).fStockFleets(lStock, lFleet).fF(row, col), "#0.####")
-                                    Me.dgvTable.Rows(row + lnrowEco).Cells(col).Value = Format(moBioEcos(lYear).fStockFleets(lStock, lFleet).fH(row, col), "#0.####")
-                                    Me.dgvTable.Rows(row + lnrowStFleet).Cells(col).Value = Format(moBioEcos(lYear).fStockFleets(lStock, lFleet).fC(row, col), "#0.####")
+                            For row = 0 To lnRows - 1
+                                For col = 0 To lnCols - 1
+                                    Me.dgvTable.Rows(row + lnrowFirst).Cells(col).Value = Format(moBioEcos(lYear).fStockFleets(lStock, lFleet).fF(row, col), "#0.####")
+                                    Me.dgvTable.Rows(row + lnrowSecond).Cells(col).Value = Format(moBioEcos(lYear).fStockFleets(lStock, lFleet).fH(row, col), "#0.####")
+                                    Me.dgvTable.Rows(row + lnrowThird).Cells(col).Value = Format(moBioEcos(lYear).fStockFleets(lStock, lFleet).fC(row, col), "#0.####")
                                     ' Y1 is shown to two decimals, while the other three are shown
                                     ' to four.
-                                    Me.dgvTable.Rows(row + lnrowObjetive).Cells(col).Value = Format(moBioEcos(lYear).fStockFleets(lStock, lFleet).fY1(row, col), "#0.##")
+                                    Me.dgvTable.Rows(row + lnrowFourth).Cells(col).Value = Format(moBioEcos(lYear).fStockFleets(lStock, lFleet).fY1(row, col), "#0.##")
                                 Next col
                             Next row
                             lInStockFleet = lInStockFleet + 1
@@ -370,35 +365,33 @@ Partial Public Class frmBEAMPA
                 Next lStock
 
             Case outputData.COMMERCIAL_FISHING
-                Me.dgvTable.RowCount = 4 * lColRow * lnActywites
+                Me.dgvTable.RowCount = 4 * lnRows * lnFleets
 
-                For lFleet = 0 To lnActywites - 1
+                For lFleet = 0 To lnFleets - 1
                     ' Each fleet gets the same four-block layout: E, Co, Y, Pro.
-                    lnrowEconomic = lFleet * lColRow * 4
-                    lnrowRecre1 = lColRow + lFleet * lColRow * 4
-                    lnrowRecre2 = 2 * lColRow + lFleet * lColRow * 4
-                    lnrowRecre3 = 3 * lColRow + lFleet * lColRow * 4
+                    lnrowFirst = lFleet * lnRows * 4
+                    lnrowSecond = lnRows + lFleet * lnRows * 4
+                    lnrowThird = 2 * lnRows + lFleet * lnRows * 4
+                    lnrowFourth = 3 * lnRows + lFleet * lnRows * 4
 
                     lIdfleet = CStr(moEcoParameters.fNameFleet(moEconomics(lYear).fFleets(lFleet).fIdFleet))
-                    Me.dgvTable.Rows(lnrowEconomic).HeaderCell.Value = lIdfleet & " " & modDeclare.EFFORT
-                    Me.dgvTable.Rows(lnrowRecre1).HeaderCell.Value = lIdfleet & " " & modDeclare.Co
-                    Me.dgvTable.Rows(lnrowRecre2).HeaderCell.Value = lIdfleet & " " & modDeclare.Y
-                    Me.dgvTable.Rows(lnrowRecre3).HeaderCell.Value = lIdfleet & " " & modDeclare.Pro
+                    Me.dgvTable.Rows(lnrowFirst).HeaderCell.Value = lIdfleet & " " & modDeclare.EFFORT
+                    Me.dgvTable.Rows(lnrowSecond).HeaderCell.Value = lIdfleet & " " & modDeclare.Co
+                    Me.dgvTable.Rows(lnrowThird).HeaderCell.Value = lIdfleet & " " & modDeclare.Y
+                    Me.dgvTable.Rows(lnrowFourth).HeaderCell.Value = lIdfleet & " " & modDeclare.Pro
 
-                    For row = 0 To lColRow - 1
-                        For col = 0 To lColCol - 1
-                            Me.dgvTable.Rows(row + lnrowEconomic).Cells(col).Value = Format(moEconomics(lYear).fFleets(lFleet).fE(row, col), "#0.####")
-                            Me.dgvTable.Rows(row + lnrowRecre1).Cells(col).Value = Format(moEconomics(lYear).fFleets(lFleet).fCo(row, col), "#0.##")
-                            Me.dgvTable.Rows(row + lnrowRecre2).Cells(col).Value = Format(moEconomics(lYear).fFleets(lFleet).fY(row, col), "#0.##")
-                            Me.dgvTable.Rows(row + lnrowRecre3).Cells(col).Value = Format(moEconomics(lYear).fFleets(lFleet).fPro(row, col), "#0.##")
+                    For row = 0 To lnRows - 1
+                        For col = 0 To lnCols - 1
+                            Me.dgvTable.Rows(row + lnrowFirst).Cells(col).Value = Format(moEconomics(lYear).fFleets(lFleet).fE(row, col), "#0.####")
+                            Me.dgvTable.Rows(row + lnrowSecond).Cells(col).Value = Format(moEconomics(lYear).fFleets(lFleet).fCo(row, col), "#0.##")
+                            Me.dgvTable.Rows(row + lnrowThird).Cells(col).Value = Format(moEconomics(lYear).fFleets(lFleet).fY(row, col), "#0.##")
+                            Me.dgvTable.Rows(row + lnrowFourth).Cells(col).Value = Format(moEconomics(lYear).fFleets(lFleet).fPro(row, col), "#0.##")
                         Next col
                     Next row
                 Next lFleet
 
             Case outputData.RECREATION
-                ' From here the counts are of activities and producers, replacing the fleet count
-                ' read above.
-                lnActywites = moRecreParameters.fIdActivity.Count
+                lnActivities = moRecreParameters.fIdActivity.Count
                 lnProducers = moRecreParameters.fIdProducer.Count
 
                 'Table limits
@@ -406,7 +399,7 @@ Partial Public Class frmBEAMPA
                 ' Row 0 heads the activity rows, and a second heading row sits between activities
                 ' and producers, hence the extra 2. For example, 3 activities and 2 producers need
                 ' 7 rows.
-                Me.dgvTable.RowCount = lnActywites + lnProducers + 2
+                Me.dgvTable.RowCount = lnActivities + lnProducers + 2
 
                 Me.dgvTable.Rows(0).Cells(0).Value = "Number of users"
                 Me.dgvTable.Rows(0).Cells(1).Value = "Aggregated budget"
@@ -417,7 +410,7 @@ Partial Public Class frmBEAMPA
                 ' fRecreations holds activities (type 0) and producers (type 1) together. Each
                 ' pass picks one type, so activities are always listed before producers whatever
                 ' their stored order.
-                For lR = 0 To lnActywites + lnProducers - 1
+                For lR = 0 To lnActivities + lnProducers - 1
                     If moEconomics(lYear).fRecreations(lR).fRecreationType = 0 Then
                         Me.dgvTable.Rows(lA).HeaderCell.Value = moRecreParameters.fNameActivity(moEconomics(lYear).fRecreations(lR).fIdActivity)
                         Me.dgvTable.Rows(lA).Cells(0).Value = Format(moEconomics(lYear).fRecreations(lR).fy_t, "#0.##")
@@ -433,7 +426,7 @@ Partial Public Class frmBEAMPA
                 Me.dgvTable.Rows(lA).Cells(2).Value = "Total costs"
                 lA = lA + 1
 
-                For lR = 0 To lnActywites + lnProducers - 1
+                For lR = 0 To lnActivities + lnProducers - 1
                     If moEconomics(lYear).fRecreations(lR).fRecreationType = 1 Then
                         Me.dgvTable.Rows(lA).HeaderCell.Value = moRecreParameters.fNameProducer(moEconomics(lYear).fRecreations(lR).fIdProducer)
                         Me.dgvTable.Rows(lA).Cells(0).Value = Format(moEconomics(lYear).fRecreations(lR).f_Y_t, "#0.##")

@@ -106,11 +106,13 @@ Partial Public Class frmBEAMPA
         Dim ind As Integer
         Dim row As Integer
         Dim col As Integer
-        Dim stockNameInd As String
+        Dim fleetNameInd As String
         Dim nStocks As Integer
         Dim nFleets As Integer
         Dim nActivities As Integer
-        Dim activNameInd As String
+        Dim nProducers As Integer
+        Dim typeValueInd As String
+        Dim spaceInd As Integer
         Dim auxMPATypeValues As typeMPA
 
         ' Any failure in the steps below skips the rest, including enabling the simulation run at
@@ -169,18 +171,18 @@ Partial Public Class frmBEAMPA
                         ' InStr is 1-based and returns 0 when there is no space. For "1 highly
                         ' protected" it returns 2, and Substring(0, 1) gives "1". Text without a
                         ' space makes Substring throw, which the Catch below reports.
-                        stkIndex = InStr(cmbTypeValuesMPA.Items(row), " ")
-                        activNameInd = cmbTypeValuesMPA.Items(row).ToString.Substring(0, stkIndex - 1)
+                        spaceInd = InStr(cmbTypeValuesMPA.Items(row), " ")
+                        typeValueInd = cmbTypeValuesMPA.Items(row).ToString.Substring(0, spaceInd - 1)
 
                     Next row
 
                     'get the first values for btnChangeColor
-                    stkIndex = InStr(cmbTypeValuesMPA.Text, " ")
-                    activNameInd = cmbTypeValuesMPA.Text.Substring(0, stkIndex - 1)
+                    spaceInd = InStr(cmbTypeValuesMPA.Text, " ")
+                    typeValueInd = cmbTypeValuesMPA.Text.Substring(0, spaceInd - 1)
 
                     ' The code before the first space in the selected item is the key into the
                     ' regime colour collection. The stored value is read as a colour name.
-                    btnChangeColor.BackColor = System.Drawing.Color.FromName(mcolColorRegimeValues.Item(activNameInd))
+                    btnChangeColor.BackColor = System.Drawing.Color.FromName(mcolColorRegimeValues.Item(typeValueInd))
 
                     'load all values existing in the grid display
                     For row = 0 To mnRow - 1
@@ -357,11 +359,10 @@ Partial Public Class frmBEAMPA
 
             For ind = 1 To nFleets
 
-                ' This variable holds a fleet name, not a stock name.
-                stockNameInd = moEcoParameters.fNameFleet(ind.ToString)
+                fleetNameInd = moEcoParameters.fNameFleet(ind.ToString)
 
                 rowCmbNew = dttIniEffort.NewRow()
-                rowCmbNew("text") = stockNameInd
+                rowCmbNew("text") = fleetNameInd
                 rowCmbNew("value") = ind
 
                 dttIniEffort.Rows.Add(rowCmbNew)
@@ -418,17 +419,17 @@ Partial Public Class frmBEAMPA
 
             'showing recre parameters by producer
 
-            nActivities = moRecreParameters.fNameProducer.Count
+            nProducers = moRecreParameters.fNameProducer.Count
 
-            If nActivities < 1 Then
-                nActivities = 0
+            If nProducers < 1 Then
+                nProducers = 0
             Else
-                dgvProducersRecr.RowCount = nActivities
+                dgvProducersRecr.RowCount = nProducers
             End If
 
-            txtProdNumber.Text = nActivities
+            txtProdNumber.Text = nProducers
 
-            For ind = 1 To nActivities
+            For ind = 1 To nProducers
                 dgvProducersRecr.Rows(ind - 1).Cells(0).Value = moRecreParameters.fNameProducer(ind.ToString) 'nombre
                 dgvProducersRecr.Rows(ind - 1).Cells(1).Value = moRecreParameters.fc1rProducer(ind.ToString) 'c1r
                 dgvProducersRecr.Rows(ind - 1).Cells(2).Value = moRecreParameters.fc21rProducer(ind.ToString) 'c21r

@@ -240,8 +240,8 @@ Partial Public Class frmBEAMPA
 
     Private Sub btnChangeColor_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnChangeColor.Click
 
-        Dim mnPosition As Integer
-        Dim msTypeValue As String
+        Dim nPosition As Integer
+        Dim sTypeValue As String
 
         clrTypeValuesMPA.ShowDialog()
 
@@ -254,18 +254,18 @@ Partial Public Class frmBEAMPA
             btnChangeColor.BackColor = clrTypeValuesMPA.Color
 
             ' The combo text is expected as "<value> <description>". InStr is 1-based, so
-            ' mnPosition - 1 is the length of the first word. Text with no space gives 0 here, and
+            ' nPosition - 1 is the length of the first word. Text with no space gives 0 here, and
             ' Substring(0, -1) throws.
-            mnPosition = InStr(cmbTypeValuesMPA.Text, " ")
-            msTypeValue = cmbTypeValuesMPA.Text.Substring(0, mnPosition - 1)
+            nPosition = InStr(cmbTypeValuesMPA.Text, " ")
+            sTypeValue = cmbTypeValuesMPA.Text.Substring(0, nPosition - 1)
 
             ' A Collection item cannot be replaced in place, so the old entry is removed and the
             ' new name is added under the same key, in the colours of the map type shown.
             Dim colColor As Collection = mcolColorRegimeValues
             If cmbTypeMPA.SelectedValue = typeMPA.HABITAT Then colColor = mcolColorHabitatValues
             If cmbTypeMPA.SelectedValue = typeMPA.DEPTH Then colColor = mcolColorDepthValues
-            colColor.Remove(msTypeValue)
-            colColor.Add(clrTypeValuesMPA.Color.Name, msTypeValue)
+            colColor.Remove(sTypeValue)
+            colColor.Add(clrTypeValuesMPA.Color.Name, sTypeValue)
 
         End If
 
@@ -401,34 +401,34 @@ Partial Public Class frmBEAMPA
     End Sub
 
     Private Sub cmbTypeValuesMPA_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbTypeValuesMPA.SelectedIndexChanged
-        Dim mcolColorValues As New Collection
-        Dim mnPosition As Integer
-        Dim msTypeValue As String
+        Dim colColorValues As New Collection
+        Dim nPosition As Integer
+        Dim sTypeValue As String
 
-        ' If no type matches, mcolColorValues stays a new empty Collection and the lookup below is
+        ' If no type matches, colColorValues stays a new empty Collection and the lookup below is
         ' skipped.
         Select Case cmbTypeMPA.SelectedValue
             Case typeMPA.REGIME
-                mcolColorValues = mcolColorRegimeValues
+                colColorValues = mcolColorRegimeValues
             Case typeMPA.HABITAT
-                mcolColorValues = mcolColorHabitatValues
+                colColorValues = mcolColorHabitatValues
             Case typeMPA.DEPTH
-                mcolColorValues = mcolColorDepthValues
+                colColorValues = mcolColorDepthValues
 
 
         End Select
 
-        If mcolColorValues.Count = 0 Then
+        If colColorValues.Count = 0 Then
         Else
-            mnPosition = InStr(cmbTypeValuesMPA.Text, " ")
-            msTypeValue = cmbTypeValuesMPA.Text.Substring(0, mnPosition - 1)
+            nPosition = InStr(cmbTypeValuesMPA.Text, " ")
+            sTypeValue = cmbTypeValuesMPA.Text.Substring(0, nPosition - 1)
 
             ' A key missing from the collection throws here.
-            btnChangeColor.BackColor = Color.FromName(mcolColorValues(msTypeValue))
+            btnChangeColor.BackColor = Color.FromName(colColorValues(sTypeValue))
 
         End If
         ' This clears only the local reference; the form's colour collections are kept.
-        mcolColorValues = Nothing
+        colColorValues = Nothing
 
     End Sub
 

@@ -275,15 +275,12 @@ Partial Public Class frmBEAMPA
                         Next
                     Next
                 Else
-                    ' The loop names are swapped: nCol walks rows and nRow walks columns. Rows,
-                    ' cells and the stored matrix are all indexed by the same pair, so the grid
-                    ' stays consistent.
-                    For nCol = 0 To (moMPAGrid.fnRow - 1)
-                        For nRow = 0 To (moMPAGrid.fnCol - 1)
-                            If dgvValuesMPA.Rows(nCol).Cells(nRow).Value = regimeValues.LAND Then
-                                dgvIniConditionsBio.Rows(nCol).Cells(nRow).Value = 0
+                    For nRow = 0 To (moMPAGrid.fnRow - 1)
+                        For nCol = 0 To (moMPAGrid.fnCol - 1)
+                            If dgvValuesMPA.Rows(nRow).Cells(nCol).Value = regimeValues.LAND Then
+                                dgvIniConditionsBio.Rows(nRow).Cells(nCol).Value = 0
                             Else
-                                dgvIniConditionsBio.Rows(nCol).Cells(nRow).Value = mcolB0.Item(sValue)(nCol, nRow)
+                                dgvIniConditionsBio.Rows(nRow).Cells(nCol).Value = mcolB0.Item(sValue)(nRow, nCol)
                             End If
                         Next
                     Next
@@ -304,12 +301,12 @@ Partial Public Class frmBEAMPA
                         Next
                     Next
                 Else
-                    For nCol = 0 To (moMPAGrid.fnRow - 1)
-                        For nRow = 0 To (moMPAGrid.fnCol - 1)
-                            If dgvValuesMPA.Rows(nCol).Cells(nRow).Value = regimeValues.LAND Then
-                                dgvIniConditionsBio.Rows(nCol).Cells(nRow).Value = 0
+                    For nRow = 0 To (moMPAGrid.fnRow - 1)
+                        For nCol = 0 To (moMPAGrid.fnCol - 1)
+                            If dgvValuesMPA.Rows(nRow).Cells(nCol).Value = regimeValues.LAND Then
+                                dgvIniConditionsBio.Rows(nRow).Cells(nCol).Value = 0
                             Else
-                                dgvIniConditionsBio.Rows(nCol).Cells(nRow).Value = mcolR0.Item(sValue)(nCol, nRow)
+                                dgvIniConditionsBio.Rows(nRow).Cells(nCol).Value = mcolR0.Item(sValue)(nRow, nCol)
                             End If
                         Next
                     Next
@@ -328,12 +325,12 @@ Partial Public Class frmBEAMPA
                         Next
                     Next
                 Else
-                    For nCol = 0 To (moMPAGrid.fnRow - 1)
-                        For nRow = 0 To (moMPAGrid.fnCol - 1)
-                            If dgvValuesMPA.Rows(nCol).Cells(nRow).Value = regimeValues.LAND Then
-                                dgvIniConditionsBio.Rows(nCol).Cells(nRow).Value = 0
+                    For nRow = 0 To (moMPAGrid.fnRow - 1)
+                        For nCol = 0 To (moMPAGrid.fnCol - 1)
+                            If dgvValuesMPA.Rows(nRow).Cells(nCol).Value = regimeValues.LAND Then
+                                dgvIniConditionsBio.Rows(nRow).Cells(nCol).Value = 0
                             Else
-                                dgvIniConditionsBio.Rows(nCol).Cells(nRow).Value = mcolW0.Item(sValue)(nCol, nRow)
+                                dgvIniConditionsBio.Rows(nRow).Cells(nCol).Value = mcolW0.Item(sValue)(nRow, nCol)
                             End If
                         Next
                     Next
