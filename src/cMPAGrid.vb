@@ -41,7 +41,7 @@ Public Class cMPAGrid
         mmatMPADepth = matMPADepth
 
         'obtain the average of quality MPA matrix for every value except -1
-        mX = modMatrixMath.fMeanMatrixForCalculableValues(matMPAQuality, -1)
+        mX = modMatrixMath.fMeanMatrixForCalculableValues(matMPAQuality, regimeValues.LAND)
 
     End Sub
 

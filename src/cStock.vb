@@ -183,8 +183,8 @@ Public Class cStock
         ReDim probabilityMask(maxRow, maxCol)
         For row = 0 To maxRow
             For col = 0 To maxCol
-                ' Cells marked -1 get probability 0; every other value counts as 1.
-                If mpaValues(row, col) = -1 Then
+                ' Land cells get probability 0; every other value counts as 1.
+                If mpaValues(row, col) = regimeValues.LAND Then
                     probabilityMask(row, col) = 0
                 Else
                     probabilityMask(row, col) = 1

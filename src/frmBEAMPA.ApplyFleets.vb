@@ -382,7 +382,7 @@ Partial Public Class frmBEAMPA
                     dgvInterMatrix.Rows(nRow).HeaderCell.Value = System.Enum.GetName(regime.GetType, nRegime)
                     ' The rows for enum values -1 and 0 are set to 0 and locked grey, so the user
                     ' cannot mark an interaction there.
-                    If nRegime = -1 Or nRegime = 0 Then
+                    If nRegime = regimeValues.LAND Or nRegime = regimeValues.NO_TAKE_ZONE Then
                         ' al principio o al final es igual a cero
                         For nFleet = 0 To dgvInterMatrix.ColumnCount - 1
                             ' Writing these cells also raises CellValueChanged. The 0 passes that
@@ -411,7 +411,7 @@ Partial Public Class frmBEAMPA
         ' Only 0 and 1 are accepted. Anything else is replaced by the value saved when editing
         ' began.
         If ((dgvInterMatrix.Item(e.ColumnIndex, e.RowIndex).Value = CStr(0)) Or (dgvInterMatrix.Item(e.ColumnIndex, e.RowIndex).Value = CStr(1))) Then Exit Sub
-        MsgBox("Enter 1 or 0 to indicate interaction or no interaction", 0 + 0, "BEAMPA")
+        MsgBox("Enter 1 or 0 to indicate interaction or no interaction", MsgBoxStyle.OkOnly, "BEAMPA")
         ' This write raises CellValueChanged again. It ends at the Nothing test or the 0/1 test as
         ' long as the saved value was empty, 0 or 1.
         dgvInterMatrix.Item(e.ColumnIndex, e.RowIndex).Value = mBeforeCellInter

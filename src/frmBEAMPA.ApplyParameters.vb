@@ -471,7 +471,7 @@ Partial Public Class frmBEAMPA
 
                 ' The format shows up to four decimals, e.g. 0.123456 is shown as "0.1235" and 3
                 ' as "3".
-                Me.txtMean.Text = Format(fMeanMatrixForCalculableValues(mmatMPAQuality, -1), "#0.####")
+                Me.txtMean.Text = Format(fMeanMatrixForCalculableValues(mmatMPAQuality, regimeValues.LAND), "#0.####")
 
             Case System.Enum.GetName(GetType(modDeclare.typeMPA), modDeclare.typeMPA.DEPTH)
 

@@ -40,13 +40,13 @@ Partial Public Class frmBEAMPA
                 ' rMPA and hMPA are never assigned, so only their enum type reaches fNew; habitat
                 ' and depth both pass defaultEnum.
                 objEnum = rMPA
-                nTypeMPA = 0
+                nTypeMPA = typeMPA.REGIME
             Case System.Enum.GetName(GetType(typeMPA), typeMPA.HABITAT)
                 objEnum = hMPA
-                nTypeMPA = 1
+                nTypeMPA = typeMPA.HABITAT
             Case System.Enum.GetName(GetType(typeMPA), typeMPA.DEPTH)
                 objEnum = hMPA
-                nTypeMPA = 2
+                nTypeMPA = typeMPA.DEPTH
             Case Else
                 MessageBox.Show("Not valid MPA type.", "BEAMPA")
                 Exit Sub

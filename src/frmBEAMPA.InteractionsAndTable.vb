@@ -56,7 +56,7 @@ Partial Public Class frmBEAMPA
                         For lm = 0 To lnFleets - 1
                             ' Regimes -1 and 0 are fixed at 0, grey and read-only. Only the other
                             ' regimes read a stored value from fcolValuesInter.
-                            If ln = -1 Or ln = 0 Then
+                            If ln = regimeValues.LAND Or ln = regimeValues.NO_TAKE_ZONE Then
                                 Me.dgvInterMatrix.Rows(lIDarea).Cells(lm).Value = 0
                                 Me.dgvInterMatrix.Rows(lIDarea).Cells(lm).Style.BackColor = Color.LightGray
                                 Me.dgvInterMatrix.Rows(lIDarea).Cells(lm).ReadOnly = True

@@ -418,11 +418,11 @@ Partial Public Class frmBEAMPA
 
         Select Case cmbTypeMPA.Text
             Case typeMPA.REGIME.ToString
-                mpaType = 0
+                mpaType = typeMPA.REGIME
             Case typeMPA.HABITAT.ToString
-                mpaType = 1
+                mpaType = typeMPA.HABITAT
             Case typeMPA.DEPTH.ToString
-                mpaType = 2
+                mpaType = typeMPA.DEPTH
             ' Any text other than the three typeMPA names gives 9999, a value outside the 0 to 2
             ' range.
             Case Else

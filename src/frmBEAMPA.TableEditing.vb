@@ -47,7 +47,7 @@ Partial Public Class frmBEAMPA
                                 ' raises on empty or non-numeric text. A biomass cell is unlocked
                                 ' only when the previous entry was -1; other changes leave its
                                 ' lock as it was.
-                                If CDbl(mBeforeCellValue) = -1 Then
+                                If CDbl(mBeforeCellValue) = regimeValues.LAND Then
                                     dgvIniConditionsBio(e.ColumnIndex, e.RowIndex).Style.BackColor = Color.White
                                     dgvIniConditionsBio(e.ColumnIndex, e.RowIndex).ReadOnly = False
                                 End If
@@ -68,7 +68,7 @@ Partial Public Class frmBEAMPA
                                     ' An effort cell reopens only when the previous entry was -1
                                     ' or 0. A change between any other accepted values keeps the
                                     ' current lock.
-                                    If CDbl(mBeforeCellValue) = -1 Or CDbl(mBeforeCellValue) = 0 Then
+                                    If CDbl(mBeforeCellValue) = regimeValues.LAND Or CDbl(mBeforeCellValue) = regimeValues.NO_TAKE_ZONE Then
                                         dgvEffortGrid(e.ColumnIndex, e.RowIndex).Style.BackColor = Color.White
                                         dgvEffortGrid(e.ColumnIndex, e.RowIndex).ReadOnly = False
                                     End If
@@ -79,12 +79,12 @@ Partial Public Class frmBEAMPA
                             ' loaded.
                             If Not IsNothing(mmatMPAQuality) Then
                                 If dgvValuesMPA(e.ColumnIndex, e.RowIndex).Value = regimeValues.LAND Then
-                                    mmatMPAQuality(e.RowIndex, e.ColumnIndex) = -1
+                                    mmatMPAQuality(e.RowIndex, e.ColumnIndex) = regimeValues.LAND
                                 Else
                                     ' This handler never writes mmatMPAValues, so it still holds
                                     ' the regime from before this edit. A stored -1 means the cell
                                     ' is leaving that state, and the marker is cleared to 0.
-                                    If mmatMPAValues(e.RowIndex, e.ColumnIndex) = -1 Then
+                                    If mmatMPAValues(e.RowIndex, e.ColumnIndex) = regimeValues.LAND Then
                                         mmatMPAQuality(e.RowIndex, e.ColumnIndex) = 0
                                     End If
                                 End If
@@ -92,9 +92,9 @@ Partial Public Class frmBEAMPA
 
                             If Not IsNothing(mmatMPADepth) Then
                                 If dgvValuesMPA(e.ColumnIndex, e.RowIndex).Value = regimeValues.LAND Then
-                                    mmatMPADepth(e.RowIndex, e.ColumnIndex) = -1
+                                    mmatMPADepth(e.RowIndex, e.ColumnIndex) = regimeValues.LAND
                                 Else
-                                    If mmatMPAValues(e.RowIndex, e.ColumnIndex) = -1 Then
+                                    If mmatMPAValues(e.RowIndex, e.ColumnIndex) = regimeValues.LAND Then
                                         mmatMPADepth(e.RowIndex, e.ColumnIndex) = 0
                                     End If
                                 End If

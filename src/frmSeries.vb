@@ -253,7 +253,7 @@ Public Class frmSeries
 
             'ADDING AREA FOR COMBOBOX
             For Each i In System.Enum.GetValues(viRegime.GetType)
-                If (i <> -1) Then
+                If (i <> regimeValues.LAND) Then
                     mCmbBioArea.Items.Add(System.Enum.GetName(viRegime.GetType, i))
                     mCmbEcoArea.Items.Add(System.Enum.GetName(viRegime.GetType, i))
                     mCmbBioEcoArea.Items.Add(System.Enum.GetName(viRegime.GetType, i))
@@ -576,7 +576,7 @@ Public Class frmSeries
             If IsNothing(mCmbBioCell.SelectedItem) Then Exit Sub
 
             'IF THE COLUMNINDEX OF THE CELL SELECTED CORRESPONDS WITH THE COLUMN FOR THE STOCK COMBOBOX
-            If dgvBioSeries.CurrentCell.ColumnIndex = 1 Then
+            If dgvBioSeries.CurrentCell.ColumnIndex = NAME_COL Then
                 ' Only column 1 has DataRowView items with "text" and "value". The variable and
                 ' area lists hold plain strings, which have no such item, so they must stay out of
                 ' this branch. The cell value gets the name and the Tag gets the stock id that
@@ -615,7 +615,7 @@ Public Class frmSeries
             If IsNothing(mCmbEcoCell.SelectedItem) Then Exit Sub
 
             'IF THE COLUMNINDEX OF THE CELL SELECTED CORRESPONDS WITH THE COLUMN FOR THE FLEET COMBOBOX
-            If dgvEcoSeries.CurrentCell.ColumnIndex = 1 Then
+            If dgvEcoSeries.CurrentCell.ColumnIndex = NAME_COL Then
                 ' Same as the stock case. Column 1 here is the fleet list, and its id goes to the
                 ' Tag read under KEY_FLEET_ID.
                 dgvEcoSeries.Item(dgvEcoSeries.CurrentCell.ColumnIndex, dgvEcoSeries.CurrentCell.RowIndex).Value = mCmbEcoCell.SelectedItem.Item("text")
@@ -663,7 +663,7 @@ Public Class frmSeries
             End If
 
             'IF THE COLUMNINDEX OF THE CELL SELECTED CORRESPONDS WITH THE COLUMN FOR THE STOCK OR FLEET COMBOBOX
-            If dgvBioEcoSeries.CurrentCell.ColumnIndex = 1 Or dgvBioEcoSeries.CurrentCell.ColumnIndex = 2 Then
+            If dgvBioEcoSeries.CurrentCell.ColumnIndex = NAME_COL Or dgvBioEcoSeries.CurrentCell.ColumnIndex = NAME2_COL Then
                 ' Columns 1 and 2 are the stock and fleet lists. The area and variable columns
                 ' hold strings and are never written here.
                 dgvBioEcoSeries.Item(dgvBioEcoSeries.CurrentCell.ColumnIndex, dgvBioEcoSeries.CurrentCell.RowIndex).Value = mCmbBioEcoCell.SelectedItem.Item("text")
