@@ -1236,7 +1236,7 @@ Public Class cDataHandle
                 ' file line itself is keyed by the regime name. oEcoParameters must already be
                 ' built, because the fleet ids come from it. CByte throws OverflowException
                 ' outside 0..255.
-                colValuesInter.Add(CByte(arrValues(intColumn - 1)), CStr(intRow.ToString & "-" & oEcoParameters.fIdFleet(intColumn.ToString)))
+                colValuesInter.Add(CByte(arrValues(intColumn - 1)), intRow.ToString & "-" & oEcoParameters.fIdFleet(intColumn.ToString))
             Next
         Next
         ' INTER_COL and INTER_ROW are read without a Contains check and converted with CInt, so

@@ -71,7 +71,7 @@ Public Class cEconomic
             counterValid = 0
             For counterRow = 0 To moMPAGrid.fnRow - 1
                 For counterCol = 0 To moMPAGrid.fnCol - 1
-                    valueMPA = CInt(moMPAGrid.fMPAValues(counterRow, counterCol))
+                    valueMPA = moMPAGrid.fMPAValues(counterRow, counterCol)
                     ' Every cell's MPA value must be a regime key in oInterFleet, otherwise Item
                     ' throws. An interaction of 0 closes the cell to the fleet.
                     If oInterFleet.Item(CStr(valueMPA)) = 0 Then Continue For
@@ -89,7 +89,7 @@ Public Class cEconomic
             actualCatch2 = moEcoParameters.fCatch2.Item(sIdFleet) / counterValid
             For counterRow = 0 To moMPAGrid.fnRow - 1
                 For counterCol = 0 To moMPAGrid.fnCol - 1
-                    valueMPA = CInt(moMPAGrid.fMPAValues(counterRow, counterCol))
+                    valueMPA = moMPAGrid.fMPAValues(counterRow, counterCol)
                     If oInterFleet.Item(CStr(valueMPA)) = 0 Then
                         dCatch2(counterRow, counterCol) = 0
                     Else
@@ -134,7 +134,7 @@ Public Class cEconomic
 
             For counterRow = 0 To moMPAGrid.fnRow - 1
                 For counterCol = 0 To moMPAGrid.fnCol - 1
-                    valueMPA = CInt(moMPAGrid.fMPAValues(counterRow, counterCol))
+                    valueMPA = moMPAGrid.fMPAValues(counterRow, counterCol)
                     If oInterFleet.Item(CStr(valueMPA)) = 0 Then
                         dCo3(counterRow, counterCol) = 0
                         dCo4(counterRow, counterCol) = 0
@@ -309,7 +309,7 @@ Public Class cEconomic
 
             'Dim enumerator depends of the number of regimes
             For Each nRegime In System.Enum.GetValues(oRegimenValues.GetType) 'potential problems if oRegimenValues in the future is modify
-                colInterFleet.Add(moInterMatrix.fcolValuesInter.Item(CStr(nRegime.ToString & "-" & idFleet)), CStr(nRegime.ToString), , )
+                colInterFleet.Add(moInterMatrix.fcolValuesInter.Item(nRegime.ToString & "-" & idFleet), nRegime.ToString, , )
             Next
         Catch ex As Exception
             System.Windows.Forms.MessageBox.Show("Error in cEconomic.fInterFleet", "BEAMPA")

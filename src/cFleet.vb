@@ -262,9 +262,7 @@ Public Class cFleet
 
     Friend Sub fCalculateProf(ByRef Pro(,) As Double)
 
-        Dim iAdd As Double
-        iAdd = modMatrixMath.fAddMatrix(Pro)
-        mProf = iAdd
+        mProf = modMatrixMath.fAddMatrix(Pro)
 
     End Sub
 
@@ -279,11 +277,7 @@ Public Class cFleet
 
     Friend Function fAddE(ByRef E(,) As Double) As Double
 
-        Dim iAdd As Double
-
-        iAdd = modMatrixMath.fAddMatrix(E)
-
-        fAddE = iAdd
+        fAddE = modMatrixMath.fAddMatrix(E)
 
     End Function
 

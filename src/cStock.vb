@@ -202,7 +202,6 @@ Public Class cStock
             powerL = -1 * mob
 
             Dim distributedS(,) As Double
-            ReDim distributedS(maxRow, maxCol)
             distributedS = S
 
             Call fRedistribution(powerL, powerR, S, probabilityMask, distributedS)
@@ -212,7 +211,6 @@ Public Class cStock
             powerL = -1 * mob
 
             Dim distributedS(,) As Double
-            ReDim distributedS(maxRow, maxCol)
             distributedS = S
 
             Call fRedistributionNineTypeCells(powerL, powerR, S, probabilityMask, distributedS)

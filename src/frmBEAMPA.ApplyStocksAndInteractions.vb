@@ -92,7 +92,6 @@ Partial Public Class frmBEAMPA
         ' with the same count keeps its data.
         If cmbIniConditionsBio.Items.Count = 3 * colStockName.Count Then
         Else
-            Dim matTemp1(,) As Double, matTemp2(,) As Double, matTemp3(,) As Double
             dgvIniConditionsBio.SelectAll()
             dgvIniConditionsBio.ClearSelection()
             ' clear initial conditions for all stock
@@ -102,18 +101,12 @@ Partial Public Class frmBEAMPA
             ' The collections are cleared first because Collection.Add throws when a key already
             ' exists.
             For i As Int32 = 1 To dgvValuesBio.RowCount
-                ReDim matTemp1(0 To mnRow - 1, 0 To mnCol - 1)
-                ReDim matTemp2(0 To mnRow - 1, 0 To mnCol - 1)
-                ReDim matTemp3(0 To mnRow - 1, 0 To mnCol - 1)
-                matTemp1 = Nothing
-                matTemp2 = Nothing
-                matTemp3 = Nothing
                 ' Every stock gets Nothing placeholders keyed "1".."n", so the missing-data check
                 ' in btnApplyBioPar_Click stops the apply until each B0, R0 and W0 matrix has been
                 ' filled.
-                mcolB0.Add(CType(matTemp1, Object), i.ToString)
-                mcolR0.Add(matTemp2, i.ToString)
-                mcolW0.Add(matTemp3, i.ToString)
+                mcolB0.Add(Nothing, i.ToString)
+                mcolR0.Add(Nothing, i.ToString)
+                mcolW0.Add(Nothing, i.ToString)
             Next
         End If
         fLoadListStockAndStateVar(colStockName)
@@ -152,7 +145,7 @@ Partial Public Class frmBEAMPA
     '-------------------------------------------------------------------
     Private Sub btnApplyBioPar_Click(ByVal sender As System.Object, _
                                      ByVal e As System.EventArgs) Handles btnApplyBioPar.Click
-        For i As Int32 = 1 To CType(dgvValuesBio.RowCount, Int32)
+        For i As Int32 = 1 To dgvValuesBio.RowCount
             ' Item with a string key throws if the key is absent, so mcolB0, mcolR0 and mcolW0
             ' must already hold a key for every stock index, as btnApplyStock_Click adds them.
             If IsNothing(mcolB0.Item(i.ToString)) Or _
@@ -169,7 +162,7 @@ Partial Public Class frmBEAMPA
         Dim colMob As New Collection, colDispersion As New Collection
         ' Each collection is keyed by the row position "1".."n", the same keys used for mcolB0,
         ' mcolR0 and mcolW0.
-        For i As Int32 = 1 To CType(dgvValuesBio.RowCount, Int32)
+        For i As Int32 = 1 To dgvValuesBio.RowCount
             colIdStock.Add(i.ToString, i.ToString)
             ' A blank or empty name becomes "Stock" plus the row number, so row 3 gives "Stock3".
             If IsNothing(dgvValuesBio.Rows(i - 1).Cells(0).Value) Then
@@ -182,37 +175,37 @@ Partial Public Class frmBEAMPA
             ' Cells 1 to 7 hold Winf, k, Rec, wR, M, mobility and dispersion. Non-numeric input
             ' becomes a boxed Integer 0, while valid input is stored as Double.
             If Not IsNumeric(dgvValuesBio.Rows(i - 1).Cells(1).Value) Then
-                colvBWinf.Add(CType(0, Object), i.ToString)
+                colvBWinf.Add(0, i.ToString)
             Else
                 colvBWinf.Add(CDbl(dgvValuesBio.Rows(i - 1).Cells(1).Value), i.ToString)
             End If
             If Not IsNumeric(dgvValuesBio.Rows(i - 1).Cells(2).Value) Then
-                colvBk.Add(CType(0, Object), i.ToString)
+                colvBk.Add(0, i.ToString)
             Else
                 colvBk.Add(CDbl(dgvValuesBio.Rows(i - 1).Cells(2).Value), i.ToString)
             End If
             If Not IsNumeric(dgvValuesBio.Rows(i - 1).Cells(3).Value) Then
-                colRec.Add(CType(0, Object), i.ToString)
+                colRec.Add(0, i.ToString)
             Else
                 colRec.Add(CDbl(dgvValuesBio.Rows(i - 1).Cells(3).Value), i.ToString)
             End If
             If Not IsNumeric(dgvValuesBio.Rows(i - 1).Cells(4).Value) Then
-                colwR.Add(CType(0, Object), i.ToString)
+                colwR.Add(0, i.ToString)
             Else
                 colwR.Add(CDbl(dgvValuesBio.Rows(i - 1).Cells(4).Value), i.ToString)
             End If
             If Not IsNumeric(dgvValuesBio.Rows(i - 1).Cells(5).Value) Then
-                colM.Add(CType(0, Object), i.ToString)
+                colM.Add(0, i.ToString)
             Else
                 colM.Add(CDbl(dgvValuesBio.Rows(i - 1).Cells(5).Value), i.ToString)
             End If
             If Not IsNumeric(dgvValuesBio.Rows(i - 1).Cells(6).Value) Then
-                colMob.Add(CType(0, Object), i.ToString)
+                colMob.Add(0, i.ToString)
             Else
                 colMob.Add(CDbl(dgvValuesBio.Rows(i - 1).Cells(6).Value), i.ToString)
             End If
             If Not IsNumeric(dgvValuesBio.Rows(i - 1).Cells(7).Value) Then
-                colDispersion.Add(CType(0, Object), i.ToString)
+                colDispersion.Add(0, i.ToString)
             Else
                 colDispersion.Add(CDbl(dgvValuesBio.Rows(i - 1).Cells(7).Value), i.ToString)
             End If
@@ -227,7 +220,7 @@ Partial Public Class frmBEAMPA
         ' These grids must already have at least as many rows or columns as there are stocks, or
         ' the index is out of range; fIdStock maps the position to an id, and that id looks up the
         ' name.
-        For i As Int32 = 1 To CType(moBioParameters.fIdStock.Count, Int32)
+        For i As Int32 = 1 To moBioParameters.fIdStock.Count
             dgvBioEcoPar.Rows(i - 1).HeaderCell.Value = moBioParameters.fNameStock.Item(moBioParameters.fIdStock(i.ToString))
             dgvInterStockFleet.Rows(i - 1).HeaderCell.Value = moBioParameters.fNameStock.Item(moBioParameters.fIdStock(i.ToString))
             ' Relaton matrix between stocks and regimes
@@ -261,8 +254,8 @@ Partial Public Class frmBEAMPA
                     ' The key uses the regime's numeric value, not the row index; regime value 2
                     ' and column 3 give "2-3". Accepted cells are stored as Byte and the fallback
                     ' as a boxed Integer 0.
-                    colInterMatrix.Add(CByte(dgvInterMatrix.Rows(nc).Cells(j - 1).Value), CType(CInt(a).ToString & "-" & j.ToString, String))
-                Else : colInterMatrix.Add(CType(0, Object), CType(CInt(a).ToString & "-" & j.ToString, String))
+                    colInterMatrix.Add(CByte(dgvInterMatrix.Rows(nc).Cells(j - 1).Value), CInt(a).ToString & "-" & j.ToString)
+                Else : colInterMatrix.Add(0, CInt(a).ToString & "-" & j.ToString)
                 End If
             Next
             nc = nc + 1
@@ -277,14 +270,14 @@ Partial Public Class frmBEAMPA
         mcolInterStockFleet.Clear()
         ' Keys are "row-column" by grid position (row 2, column 3 gives "2-3"), and the Clear
         ' above is needed because a repeated key would make Add throw.
-        For i As Int32 = 1 To CType(dgvInterStockFleet.RowCount, Int32)
+        For i As Int32 = 1 To dgvInterStockFleet.RowCount
             For j As Int32 = 1 To dgvInterStockFleet.ColumnCount
                 If dgvInterStockFleet.Rows(i - 1).Cells(j - 1).Value = CStr(0) Or _
                     dgvInterStockFleet.Rows(i - 1).Cells(j - 1).Value = CStr(1) Then
                     ' The cell value is stored as it is, unlike colInterMatrix, which converts it
                     ' to Byte.
                     mcolInterStockFleet.Add(dgvInterStockFleet.Rows(i - 1).Cells(j - 1).Value, i.ToString & "-" & j.ToString)
-                Else : mcolInterStockFleet.Add(CType(0, Object), i.ToString & "-" & j.ToString)
+                Else : mcolInterStockFleet.Add(0, i.ToString & "-" & j.ToString)
                 End If
             Next
         Next
@@ -293,12 +286,12 @@ Partial Public Class frmBEAMPA
         mcolInterRecreation.Clear()
         ' Same rule as the stock-fleet matrix: 0 or 1 is kept, anything else becomes 0, with keys
         ' "row-column".
-        For i As Int32 = 1 To CType(dgvInterRecreation.RowCount, Int32)
-            For j As Int32 = 1 To CType(dgvInterRecreation.ColumnCount, Int32)
+        For i As Int32 = 1 To dgvInterRecreation.RowCount
+            For j As Int32 = 1 To dgvInterRecreation.ColumnCount
                 If dgvInterRecreation.Rows(i - 1).Cells(j - 1).Value = CStr(0) Or _
                     dgvInterRecreation.Rows(i - 1).Cells(j - 1).Value = CStr(1) Then
                     mcolInterRecreation.Add(dgvInterRecreation.Rows(i - 1).Cells(j - 1).Value, i.ToString & "-" & j.ToString)
-                Else : mcolInterRecreation.Add(CType(0, Object), i.ToString & "-" & j.ToString)
+                Else : mcolInterRecreation.Add(0, i.ToString & "-" & j.ToString)
                 End If
             Next
         Next

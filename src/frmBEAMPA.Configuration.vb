@@ -250,13 +250,13 @@ Partial Class frmBEAMPA
 
         'CARICAMENTO SINCRONO COMBO TIPO AREA MPA CON COMBO VALORE AREA MPA
         'AVVIENE ANCHE LA SELEZIONE DELL'ELEMENTO NELLA COMBO VALORI AREA MPA
-        cmbTypeMPA.Text = [Enum].GetName(Me.typeMPA.GetType, Me.typeMPA.REGIME)
+        cmbTypeMPA.Text = [Enum].GetName(Me.typeMPA.GetType, typeMPA.REGIME)
         ' Setting Text above selects the matching bound row, so SelectedValue already holds the
         ' REGIME value when this reads it to fill the value list.
         Call fLoadListTypeValues()
 
         'CARICAMENTO COMBO TIPO AREA MPA RIGHE
-        cmbRowType.Text = [Enum].GetName(Me.typeMPA.GetType, Me.typeMPA.REGIME)
+        cmbRowType.Text = [Enum].GetName(Me.typeMPA.GetType, typeMPA.REGIME)
         AddHandler cmbTypeMPA.SelectedIndexChanged, AddressOf cmbTypeMPA_SelectedIndexChanged
 
         'DEFINIZIONE TIPO COLONNA GRID VALORI
@@ -280,7 +280,7 @@ Partial Class frmBEAMPA
         Next
 
         'SELEZIONE COMBO INTERVALLO COLONNE
-        cmbColumnType.Text = [Enum].GetName(Me.entities.GetType, Me.entities.FLEETS)
+        cmbColumnType.Text = [Enum].GetName(Me.entities.GetType, entities.FLEETS)
 
     End Sub
 

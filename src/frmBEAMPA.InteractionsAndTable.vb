@@ -31,8 +31,8 @@ Partial Public Class frmBEAMPA
         lnStocks = moBioParameters.fIdStock.Count
         lnFleets = moEcoParameters.fIdFleet.Count
 
-        Me.cmbRowType.Text = CStr([Enum].GetName(lTypeMPA.GetType, moInterMatrix.frowType))
-        Me.cmbColumnType.Text = CStr([Enum].GetName(lEntity.GetType, moInterMatrix.fcolumnType))
+        Me.cmbRowType.Text = [Enum].GetName(lTypeMPA.GetType, moInterMatrix.frowType)
+        Me.cmbColumnType.Text = [Enum].GetName(lEntity.GetType, moInterMatrix.fcolumnType)
 
         Select Case moInterMatrix.fcolumnType
             'Inside fleet

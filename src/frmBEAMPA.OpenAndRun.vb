@@ -339,7 +339,7 @@ Partial Public Class frmBEAMPA
                     ' Prices are keyed "stock-fleet", so stock 2 for fleet 3 is "2-3". A pair with
                     ' no key leaves that matrix cell empty.
                     If moEcoParameters.fPrice.Contains(col.ToString & "-" & row.ToString) Then
-                        CType(dgvEcoMatrix.Rows(row - 1).Cells(col - 1), System.Windows.Forms.DataGridViewCell).Value = moEcoParameters.fPrice(col.ToString & "-" & row.ToString)
+                        dgvEcoMatrix.Rows(row - 1).Cells(col - 1).Value = moEcoParameters.fPrice(col.ToString & "-" & row.ToString)
                     End If
                 Next col
 
@@ -539,7 +539,7 @@ Partial Public Class frmBEAMPA
 		'    run Simulation
 		objSimulation.fCalculateSimulation(moBiologics, moBioEcos, moEconomics, redistributionType)
 
-		mPi = objSimulation.fPi(moEconomics).ToString
+		mPi = objSimulation.fPi(moEconomics)
 
 		'UPGRADE_NOTE: Object objSimulation may not be destroyed until it is garbage collected. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6E35BFF6-CD74-4B09-9689-3E1A43DF8969"'
 		Call objSimulation.fClose()

@@ -286,7 +286,6 @@ Partial Public Class frmBEAMPA
         Dim colIdProducer As New Collection
         Dim colNameProducer As New Collection
         Dim colc1rProducer As New Collection
-        Dim colRq As New Collection
         Dim colc21rProducer As New Collection
         Dim colc22rProducer As New Collection
         Dim colc23rProducer As New Collection
@@ -372,7 +371,6 @@ Partial Public Class frmBEAMPA
         colIdProducer = Nothing
         colNameProducer = Nothing
         colc1rProducer = Nothing
-        colRq = Nothing
         colc21rProducer = Nothing
         colc22rProducer = Nothing
         colc23rProducer = Nothing
@@ -426,7 +424,7 @@ Partial Public Class frmBEAMPA
             ' Any text other than the three typeMPA names gives 9999, a value outside the 0 to 2
             ' range.
             Case Else
-                mpaType = CStr(9999)
+                mpaType = 9999
         End Select
 
         If Not IsNumeric(txtRowDim.Text) Then
