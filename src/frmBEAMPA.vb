@@ -51,10 +51,6 @@ Partial Public Class frmBEAMPA
 
     Private mControlPanelDecSep As String
 
-    ''' <summary>
-    ''' Microsoft.VisualBasic.Collection indexes from 1, not 0, and compares string keys without
-    ''' regard to case. Adding a second item under a key that already exists throws.
-    ''' </summary>
     Private mcolColorRegimeValues As Collection
     Private mcolColorHabitatValues As Collection
     Private mcolColorDepthValues As Collection
@@ -66,10 +62,6 @@ Partial Public Class frmBEAMPA
     Private moBioEcoParameters As cBioEcoParameters
     Private moGeneralParameters As cGeneralParameters
 
-    ''' <summary>
-    ''' These arrays stay Nothing until ReDim sizes them. Until then UBound or a For Each over them
-    ''' throws instead of seeing an empty range.
-    ''' </summary>
     Private moBiologics() As cBiologic
     Private moBioEcos() As cBioEco
     Private moEconomics() As cEconomic
@@ -79,23 +71,11 @@ Partial Public Class frmBEAMPA
     Private mBeforeCellInter As String
     Private mBeforeCellInterSF As String
     Private mBeforeCellInterRec As String
-    ''' <summary>
-    ''' The same Collection rules apply here too: the first item is at index 1, and keys are
-    ''' compared without regard to case.
-    ''' </summary>
     Private mcolColors As Collection
 
-    ''' <summary>
-    ''' These matrices are also Nothing until ReDim. Visual Basic bounds are inclusive, so ReDim
-    ''' m(2, 3) holds 3 × 4 = 12 cells, not 2 × 3 = 6.
-    ''' </summary>
     Private mmatMPAValues(,) As Integer
     Private mmatMPAQuality(,) As Double
     Private mmatMPADepth(,) As Double
-    ''' <summary>
-    ''' The same Collection rules apply here: items start at index 1, and a repeated key throws on
-    ''' Add.
-    ''' </summary>
     Private mcolB0 As Collection
     Private mcolW0 As Collection
     Private mcolR0 As Collection
@@ -103,15 +83,8 @@ Partial Public Class frmBEAMPA
     Private mcolInterRecreation As Collection
     Private mcolPrice As Collection
     Private mcolEffort As Collection
-    ''' <summary>
-    ''' Both dimensions start at 0 until assigned, so a loop such as For i = 1 To mnRow runs no
-    ''' times before then.
-    ''' </summary>
     Private mnRow As Integer
     Private mnCol As Integer
-    ''' <summary>
-    ''' Every one of these flags starts False when the form is created.
-    ''' </summary>
     Private mNewMPAGrid As Boolean
     Private mNewBioPar As Boolean
     Private mNewEcoPar As Boolean
@@ -126,9 +99,6 @@ Partial Public Class frmBEAMPA
     'Array of biological - economic integration series
     Private mvecBioEcoSeries() As Collection
 
-    ''' <summary>
-    ''' This starts at 0 until it is assigned.
-    ''' </summary>
     Private mPi As Double
 
     ' Named like their enumerations, so that Me.typeMPA.GetType and the like give the enum type.
