@@ -1,23 +1,5 @@
-#Region " Imports "
-
-Imports System.Windows.Forms
-Imports System.Data.OleDb
-#End Region
-
 Partial Public Class frmBEAMPA
     Inherits System.Windows.Forms.Form
-
-#Region " Class Variables "
-    'Bio-Ecoparameters
-
-    'Bio-Ecological Results Form
-
-    'Bio-Ecological Results
-
-#End Region 'Class Variables
-
-#Region " Controls "
-#End Region 'Controls
 
 #Region " Form Events "
     ''' <summary>

@@ -1,9 +1,5 @@
 Option Explicit On
 
-Imports System.Drawing.SystemColors               ' Added for background color of cells in DGV
-Imports System.Windows.Forms.Form                 ' Added for background color of MSHierarchicalFlexGrid
-Imports System.Drawing.Color
-
 Partial Public Class frmBEAMPA
     Inherits System.Windows.Forms.Form
 

@@ -1,8 +1,6 @@
 Option Strict Off
 Option Explicit On
 
-Imports System.Runtime.InteropServices
-Imports VB = Microsoft.VisualBasic
 Partial Public Class frmBEAMPA
     Inherits System.Windows.Forms.Form
 #Region "Private methods"

@@ -82,9 +82,8 @@ Partial Public Class frmBEAMPA
                 Next ln
                 'Others
             Case Else
-                ' Nothing sets the count to 0, so the grid has no columns for column types other
-                ' than fleet and stock.
-                Me.dgvInterMatrix.ColumnCount = Nothing
+                ' The grid has no columns for column types other than fleet and stock.
+                Me.dgvInterMatrix.ColumnCount = 0
 
         End Select
 
@@ -271,15 +270,15 @@ Partial Public Class frmBEAMPA
         lnRows = moMPAGrid.fnRow
         lnCols = moMPAGrid.fnCol
 
-        ' Nothing for an Int32 is 0, so this catches a map with no rows or no columns.
-        If lnRows = Nothing Or lnCols = Nothing Then
+        ' This catches a map with no rows or no columns.
+        If lnRows = 0 Or lnCols = 0 Then
             MsgBox("There isn't output data", MsgBoxStyle.OkOnly, "BEAMPA") 'No debería de poder llamarse a esta sub porque el botón se activa desde el CmbTime que está vacio
             Exit Sub
         End If
 
         ' Setting ColumnCount to 0 clears the previous results before the grid is sized for the
         ' selected data type.
-        Me.dgvTable.ColumnCount = Nothing
+        Me.dgvTable.ColumnCount = 0
         Me.dgvTable.RowCount = 1
         'Combo columns
         Me.dgvTable.ColumnCount = lnCols

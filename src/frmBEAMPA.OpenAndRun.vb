@@ -1,18 +1,9 @@
 Option Strict Off
 Option Explicit On
 
-Imports System.Data.OleDb
-Imports System.Type
 Imports System.Enum
-Imports System.Drawing.Color
 Partial Public Class frmBEAMPA
 	Inherits System.Windows.Forms.Form
-
-	'colors for MPA grid
-
-	'objects
-
-	'	'''output styff
 
 	Private Sub OpenToolStripButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OpenToolStripButton.Click
 
@@ -541,7 +532,6 @@ Partial Public Class frmBEAMPA
 
 		mPi = objSimulation.fPi(moEconomics)
 
-		'UPGRADE_NOTE: Object objSimulation may not be destroyed until it is garbage collected. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6E35BFF6-CD74-4B09-9689-3E1A43DF8969"'
 		Call objSimulation.fClose()
 		objSimulation = Nothing
 
@@ -559,16 +549,13 @@ Partial Public Class frmBEAMPA
 		ReDim mvecBioSeries(0)
 
 		'    one stock
-		'UPGRADE_WARNING: Couldn't resolve default property of object moBioParameters.fIdStock.Count. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
 		If moBioParameters.fIdStock.Count > 0 Then
 
 			objCol = New Collection
 
 			' The only biological series is B0 of the first stock over the total area.
 			objCol.Add(STOCK_B0, KEY_VAR)
-			'UPGRADE_WARNING: Couldn't resolve default property of object moBioParameters.fNameStock(1). Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
 			objCol.Add(moBioParameters.fNameStock.Item(1), KEY_STOCK_NAME)
-			'UPGRADE_WARNING: Couldn't resolve default property of object moBioParameters.fIdStock(1). Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
 			objCol.Add(moBioParameters.fIdStock.Item(1), KEY_STOCK_ID)
 			objCol.Add(AREA_TOTAL, KEY_AREA)
 

@@ -3,9 +3,6 @@ Option Explicit On
 
 Partial Public Class frmBEAMPA
     Inherits System.Windows.Forms.Form
-#Region "Declaration variables and objects"
-
-#End Region
 #Region "Copy Option"
     Private Sub btnCopy_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCopy.Click
         ' GetClipboardContent copies only the selected cells, so nothing is copied unless at least

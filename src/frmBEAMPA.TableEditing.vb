@@ -1,22 +1,6 @@
 Partial Public Class frmBEAMPA
     Inherits System.Windows.Forms.Form
 
-#Region " Declarations "
-
-#Region "Matrix Variables"
-#End Region
-
-#Region "Control Variables"
-#End Region
-
-#Region "Initialization Variables"
-#End Region
-
-#Region "Controls"
-#End Region
-
-#End Region
-
 #Region "Tabs Color"
     Private Sub dgvValuesMPA_CellValueChanged(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgvValuesMPA.CellValueChanged
         If IsNothing(dgvValuesMPA(e.ColumnIndex, e.RowIndex).Value) Then Exit Sub
