@@ -219,7 +219,7 @@ Partial Public Class frmBEAMPA
         For i As Int32 = 1 To moBioParameters.fIdStock.Count
             dgvBioEcoPar.Rows(i - 1).HeaderCell.Value = moBioParameters.fNameStock.Item(moBioParameters.fIdStock(i.ToString))
             dgvInterStockFleet.Rows(i - 1).HeaderCell.Value = moBioParameters.fNameStock.Item(moBioParameters.fIdStock(i.ToString))
-            ' Relaton matrix between stocks and regimes
+            ' Price matrix between fleets and stocks
             dgvEcoMatrix.Columns(i - 1).HeaderText = moBioParameters.fNameStock.Item(moBioParameters.fIdStock(i.ToString))
         Next
         colNameStock = Nothing : colvBWinf = Nothing : colvBk = Nothing
@@ -241,7 +241,7 @@ Partial Public Class frmBEAMPA
         Dim colInterMatrix As New Collection, nc As Int32 = 0
         ' Enum.GetValues returns members in ascending value order, so grid row nc must match the
         ' nc-th regime value; dgvInterMatrix needs at least one row per member of regimeValues.
-        For Each a As regimeValues In [Enum].GetValues(GetType(regimeValues))
+        For Each regime As regimeValues In [Enum].GetValues(GetType(regimeValues))
             For j As Int32 = 1 To dgvValuesEco.RowCount
                 ' Only 0 or 1 is accepted; any other content, including an empty cell, is stored
                 ' as 0.
@@ -250,8 +250,8 @@ Partial Public Class frmBEAMPA
                     ' The key uses the regime's numeric value, not the row index; regime value 2
                     ' and column 3 give "2-3". Accepted cells are stored as Byte and the fallback
                     ' as a boxed Integer 0.
-                    colInterMatrix.Add(CByte(dgvInterMatrix.Rows(nc).Cells(j - 1).Value), CInt(a).ToString & "-" & j.ToString)
-                Else : colInterMatrix.Add(0, CInt(a).ToString & "-" & j.ToString)
+                    colInterMatrix.Add(CByte(dgvInterMatrix.Rows(nc).Cells(j - 1).Value), CInt(regime).ToString & "-" & j.ToString)
+                Else : colInterMatrix.Add(0, CInt(regime).ToString & "-" & j.ToString)
                 End If
             Next
             nc = nc + 1

@@ -23,7 +23,8 @@ Partial Public Class frmBEAMPA
             Dim lEcoCount As Integer = mvecEcoSeries.GetLength(0)
             Dim lBioEcoCount As Integer = mvecBioEcoSeries.GetLength(0)
             Dim lSeriesCount As Integer = lBioCount + lEcoCount + lBioEcoCount
-            Dim iHorizon As Integer      'Year counter
+            Dim iHorizon As Integer
+            Dim iYear As Integer        'Year counter
             iHorizon = moGeneralParameters.fHorizon
 
             Dim iSerieIdx As Integer    'Serie counter
@@ -100,49 +101,49 @@ Partial Public Class frmBEAMPA
                 Dim dValue(iHorizon) As Double
 
 
-                ' iStockIdx is reused here as a 1-based year counter. Chart rows start at 1, while
-                ' arrays and grid cells use iStockIdx - 1 as the year index.
-                For iStockIdx = 1 To iHorizon + 1
+                ' Chart rows start at 1, while arrays and grid cells use iYear - 1 as the year
+                ' index.
+                For iYear = 1 To iHorizon + 1
                     Select Case sVar
                         Case modDeclare.STOCK_B0
                             If sCurrentArea = modDeclare.AREA_TOTAL Then
-                                dValue(iStockIdx - 1) = modMatrixMath.fAddMatrix(moBiologics(iStockIdx - 1).foStocks(iCurrentStockIdx).fB)
+                                dValue(iYear - 1) = modMatrixMath.fAddMatrix(moBiologics(iYear - 1).foStocks(iCurrentStockIdx).fB)
                             Else
-                                dValue(iStockIdx - 1) = modMatrixMath.fAddMatrixForCalculableValue(moBiologics(iStockIdx - 1).foStocks(iCurrentStockIdx).fB, moMPAGrid.fMPAValues, iArea)
+                                dValue(iYear - 1) = modMatrixMath.fAddMatrixForCalculableValue(moBiologics(iYear - 1).foStocks(iCurrentStockIdx).fB, moMPAGrid.fMPAValues, iArea)
                             End If
                         Case modDeclare.STOCK_R0
                             If sCurrentArea = modDeclare.AREA_TOTAL Then
-                                dValue(iStockIdx - 1) = modMatrixMath.fAddMatrix(moBiologics(iStockIdx - 1).foStocks(iCurrentStockIdx).fR)
+                                dValue(iYear - 1) = modMatrixMath.fAddMatrix(moBiologics(iYear - 1).foStocks(iCurrentStockIdx).fR)
                             Else
-                                dValue(iStockIdx - 1) = modMatrixMath.fAddMatrixForCalculableValue(moBiologics(iStockIdx - 1).foStocks(iCurrentStockIdx).fR, moMPAGrid.fMPAValues, iArea)
+                                dValue(iYear - 1) = modMatrixMath.fAddMatrixForCalculableValue(moBiologics(iYear - 1).foStocks(iCurrentStockIdx).fR, moMPAGrid.fMPAValues, iArea)
                             End If
                         Case modDeclare.STOCK_S
                             If sCurrentArea = modDeclare.AREA_TOTAL Then
-                                dValue(iStockIdx - 1) = modMatrixMath.fAddMatrix(moBiologics(iStockIdx - 1).foStocks(iCurrentStockIdx).fS)
+                                dValue(iYear - 1) = modMatrixMath.fAddMatrix(moBiologics(iYear - 1).foStocks(iCurrentStockIdx).fS)
                             Else
-                                dValue(iStockIdx - 1) = modMatrixMath.fAddMatrixForCalculableValue(moBiologics(iStockIdx - 1).foStocks(iCurrentStockIdx).fS, moMPAGrid.fMPAValues, iArea)
+                                dValue(iYear - 1) = modMatrixMath.fAddMatrixForCalculableValue(moBiologics(iYear - 1).foStocks(iCurrentStockIdx).fS, moMPAGrid.fMPAValues, iArea)
                             End If
                         Case modDeclare.STOCK_W0
                             If sCurrentArea = modDeclare.AREA_TOTAL Then
                                 ' Weight is averaged rather than summed, in both the total and the
                                 ' per-area case.
-                                dValue(iStockIdx - 1) = modMatrixMath.fMeanMatrixForCalculableValues(moBiologics(iStockIdx - 1).foStocks(iCurrentStockIdx).fW, 0)
+                                dValue(iYear - 1) = modMatrixMath.fMeanMatrixForCalculableValues(moBiologics(iYear - 1).foStocks(iCurrentStockIdx).fW, 0)
                             Else
-                                dValue(iStockIdx - 1) = modMatrixMath.fMeanMatrixForCalculableValue(moBiologics(iStockIdx - 1).foStocks(iCurrentStockIdx).fW, moMPAGrid.fMPAValues, iArea)
+                                dValue(iYear - 1) = modMatrixMath.fMeanMatrixForCalculableValue(moBiologics(iYear - 1).foStocks(iCurrentStockIdx).fW, moMPAGrid.fMPAValues, iArea)
                             End If
                     End Select
 
-                    chrtSeries.Row = iStockIdx
+                    chrtSeries.Row = iYear
                     ' NaN is stored as 0 so that the chart and the grid show the same number.
-                    If Double.IsNaN(dValue(iStockIdx - 1)) Then dValue(iStockIdx - 1) = 0
+                    If Double.IsNaN(dValue(iYear - 1)) Then dValue(iYear - 1) = 0
                     ' CInt rounds to the nearest whole number, with halves going to the even
                     ' neighbour, so the chart loses every fraction and values below 0.5 plot as 0.
                     ' The grid keeps the exact value. A value beyond the Int32 range throws here
                     ' and stops the fill through the Catch.
-                    chrtSeries.Data = CInt(dValue(iStockIdx - 1))
+                    chrtSeries.Data = CInt(dValue(iYear - 1))
                     ' "#0.####" keeps at most four decimals and always one integer digit. For
                     ' example, 1234.56789 shows as "1234.5679" and 0 shows as "0".
-                    dgvChart.Rows(iColumnCounter - 1).Cells(iStockIdx - 1).Value = Format(dValue(iStockIdx - 1), "#0.####")
+                    dgvChart.Rows(iColumnCounter - 1).Cells(iYear - 1).Value = Format(dValue(iYear - 1), "#0.####")
                 Next
                 iColumnCounter += 1
             Next
@@ -180,33 +181,33 @@ Partial Public Class frmBEAMPA
                 chrtSeries.Plot.SeriesCollection(iColumnCounter).Pen.Style = MSChart20Lib.VtPenStyle.VtPenStyleSolid
                 Dim dValue(iHorizon) As Double
 
-                For iFleetIdx = 1 To iHorizon + 1
+                For iYear = 1 To iHorizon + 1
                     Select Case sVar
                         Case modDeclare.EFFORT
                             If sCurrentArea = modDeclare.AREA_TOTAL Then
-                                dValue(iFleetIdx - 1) = modMatrixMath.fAddMatrix(moEconomics(iFleetIdx - 1).fFleets(iCurrentFleetIdx).fE)
+                                dValue(iYear - 1) = modMatrixMath.fAddMatrix(moEconomics(iYear - 1).fFleets(iCurrentFleetIdx).fE)
                             Else
-                                dValue(iFleetIdx - 1) = modMatrixMath.fAddMatrixForCalculableValue(moEconomics(iFleetIdx - 1).fFleets(iCurrentFleetIdx).fE, moMPAGrid.fMPAValues, iArea)
+                                dValue(iYear - 1) = modMatrixMath.fAddMatrixForCalculableValue(moEconomics(iYear - 1).fFleets(iCurrentFleetIdx).fE, moMPAGrid.fMPAValues, iArea)
                             End If
                         Case modDeclare.Co
                             If sCurrentArea = modDeclare.AREA_TOTAL Then
-                                dValue(iFleetIdx - 1) = modMatrixMath.fAddMatrix(moEconomics(iFleetIdx - 1).fFleets(iCurrentFleetIdx).fCo)
+                                dValue(iYear - 1) = modMatrixMath.fAddMatrix(moEconomics(iYear - 1).fFleets(iCurrentFleetIdx).fCo)
                             Else
-                                dValue(iFleetIdx - 1) = modMatrixMath.fAddMatrixForCalculableValue(moEconomics(iFleetIdx - 1).fFleets(iCurrentFleetIdx).fCo, moMPAGrid.fMPAValues, iArea)
+                                dValue(iYear - 1) = modMatrixMath.fAddMatrixForCalculableValue(moEconomics(iYear - 1).fFleets(iCurrentFleetIdx).fCo, moMPAGrid.fMPAValues, iArea)
                             End If
                         Case modDeclare.Y
                             If sCurrentArea = modDeclare.AREA_TOTAL Then
-                                dValue(iFleetIdx - 1) = modMatrixMath.fAddMatrix(moEconomics(iFleetIdx - 1).fFleets(iCurrentFleetIdx).fY)
+                                dValue(iYear - 1) = modMatrixMath.fAddMatrix(moEconomics(iYear - 1).fFleets(iCurrentFleetIdx).fY)
                             Else
-                                dValue(iFleetIdx - 1) = modMatrixMath.fAddMatrixForCalculableValue(moEconomics(iFleetIdx - 1).fFleets(iCurrentFleetIdx).fY, moMPAGrid.fMPAValues, iArea)
+                                dValue(iYear - 1) = modMatrixMath.fAddMatrixForCalculableValue(moEconomics(iYear - 1).fFleets(iCurrentFleetIdx).fY, moMPAGrid.fMPAValues, iArea)
                             End If
                         Case modDeclare.Pro
                             If sCurrentArea = modDeclare.AREA_TOTAL Then
                                 ' The total profit comes from the fleet's stored profit value,
                                 ' while a single area sums the fPro matrix over that area.
-                                dValue(iFleetIdx - 1) = moEconomics(iFleetIdx - 1).fFleets(iCurrentFleetIdx).fProf
+                                dValue(iYear - 1) = moEconomics(iYear - 1).fFleets(iCurrentFleetIdx).fProf
                             Else
-                                dValue(iFleetIdx - 1) = modMatrixMath.fAddMatrixForCalculableValue(moEconomics(iFleetIdx - 1).fFleets(iCurrentFleetIdx).fPro, moMPAGrid.fMPAValues, iArea)
+                                dValue(iYear - 1) = modMatrixMath.fAddMatrixForCalculableValue(moEconomics(iYear - 1).fFleets(iCurrentFleetIdx).fPro, moMPAGrid.fMPAValues, iArea)
                             End If
                         Case modDeclare.Pro_DISC
                             ' The Pi controls are shown only when a discounted profit series is
@@ -214,18 +215,18 @@ Partial Public Class frmBEAMPA
                             lblPi.Visible = True
                             txtPi.Visible = True
                             If sCurrentArea = modDeclare.AREA_TOTAL Then
-                                dValue(iFleetIdx - 1) = moEconomics(iFleetIdx - 1).fFleets(iCurrentFleetIdx).fProfDisc
+                                dValue(iYear - 1) = moEconomics(iYear - 1).fFleets(iCurrentFleetIdx).fProfDisc
                             Else
                                 ' Outside the total, profit is discounted here by 1 / (1 + fDisc)
                                 ' ^ year, with year 0 undiscounted. For example, with fDisc = 0.05
                                 ' in year 2 the factor is 1 / 1.1025, about 0.907.
-                                dValue(iFleetIdx - 1) = modMatrixMath.fAddMatrixForCalculableValue(moEconomics(iFleetIdx - 1).fFleets(iCurrentFleetIdx).fPro, moMPAGrid.fMPAValues, iArea) * (1 / (1 + moGeneralParameters.fDisc) ^ (iFleetIdx - 1))
+                                dValue(iYear - 1) = modMatrixMath.fAddMatrixForCalculableValue(moEconomics(iYear - 1).fFleets(iCurrentFleetIdx).fPro, moMPAGrid.fMPAValues, iArea) * (1 / (1 + moGeneralParameters.fDisc) ^ (iYear - 1))
                             End If
                     End Select
-                    chrtSeries.Row = iFleetIdx
-                    If Double.IsNaN(dValue(iFleetIdx - 1)) Then dValue(iFleetIdx - 1) = 0
-                    chrtSeries.Data = CInt(dValue(iFleetIdx - 1))
-                    dgvChart.Rows(iColumnCounter - 1).Cells(iFleetIdx - 1).Value = Format(dValue(iFleetIdx - 1), "#0.####")
+                    chrtSeries.Row = iYear
+                    If Double.IsNaN(dValue(iYear - 1)) Then dValue(iYear - 1) = 0
+                    chrtSeries.Data = CInt(dValue(iYear - 1))
+                    dgvChart.Rows(iColumnCounter - 1).Cells(iYear - 1).Value = Format(dValue(iYear - 1), "#0.####")
                 Next
                 iColumnCounter += 1
             Next
@@ -258,8 +259,8 @@ Partial Public Class frmBEAMPA
                 ' marked "(NaN)" and plotted as zeros, and its grid cells stay empty.
                 If moBioEcoParameters.fInterStockFleet(iStockID.ToString & "-" & iFleetID.ToString) = 0 Then
                     chrtSeries.ColumnLabel = sColumnLabel & " (NaN)"
-                    For iFleetIdx = 1 To iHorizon + 1
-                        chrtSeries.Row = iFleetIdx
+                    For iYear = 1 To iHorizon + 1
+                        chrtSeries.Row = iYear
                         chrtSeries.Data = 0
                     Next
                     dgvChart.Rows(iColumnCounter - 1).HeaderCell.Value = sColumnLabel & " (NaN)"
@@ -282,7 +283,7 @@ Partial Public Class frmBEAMPA
                     chrtSeries.ColumnLabel = sColumnLabel
                     dgvChart.Rows(iColumnCounter - 1).HeaderCell.Value = sColumnLabel
 
-                    For iStockIdx = 1 To iHorizon + 1
+                    For iYear = 1 To iHorizon + 1
                         Select Case sVar
                             Case modDeclare.F
                                 If sCurrentArea = modDeclare.AREA_TOTAL Then
@@ -290,47 +291,46 @@ Partial Public Class frmBEAMPA
                                     ' the CInt rounding on the chart. For example, 0.0123 becomes
                                     ' 12.3 and plots as 12. The label says "(* 1000)" so readers
                                     ' can scale back.
-                                    dValue(iStockIdx - 1) = 1000 * modMatrixMath.fAddMatrix(moBioEcos(iStockIdx - 1).fStockFleets(iCurrentStockIdx, iCurrentFleetIdx).fF)
+                                    dValue(iYear - 1) = 1000 * modMatrixMath.fAddMatrix(moBioEcos(iYear - 1).fStockFleets(iCurrentStockIdx, iCurrentFleetIdx).fF)
                                 Else
-                                    dValue(iStockIdx - 1) = 1000 * modMatrixMath.fAddMatrixForCalculableValue(moBioEcos(iStockIdx - 1).fStockFleets(iCurrentStockIdx, iCurrentFleetIdx).fF, moMPAGrid.fMPAValues, iArea)
+                                    dValue(iYear - 1) = 1000 * modMatrixMath.fAddMatrixForCalculableValue(moBioEcos(iYear - 1).fStockFleets(iCurrentStockIdx, iCurrentFleetIdx).fF, moMPAGrid.fMPAValues, iArea)
                                 End If
                                 chrtSeries.ColumnLabel = sColumnLabel & " (* 1000)"
                                 dgvChart.Rows(iColumnCounter - 1).HeaderCell.Value = sColumnLabel & " (* 1000)"
                             Case modDeclare.H
                                 If sCurrentArea = modDeclare.AREA_TOTAL Then
-                                    dValue(iStockIdx - 1) = 1000 * modMatrixMath.fMeanMatrixForCalculableValues(moBioEcos(iStockIdx - 1).fStockFleets(iCurrentStockIdx, iCurrentFleetIdx).fH, 0)
+                                    dValue(iYear - 1) = 1000 * modMatrixMath.fMeanMatrixForCalculableValues(moBioEcos(iYear - 1).fStockFleets(iCurrentStockIdx, iCurrentFleetIdx).fH, 0)
                                 Else
-                                    dValue(iStockIdx - 1) = 1000 * modMatrixMath.fMeanMatrixForCalculableValue(moBioEcos(iStockIdx - 1).fStockFleets(iCurrentStockIdx, iCurrentFleetIdx).fH, moMPAGrid.fMPAValues, iArea)
+                                    dValue(iYear - 1) = 1000 * modMatrixMath.fMeanMatrixForCalculableValue(moBioEcos(iYear - 1).fStockFleets(iCurrentStockIdx, iCurrentFleetIdx).fH, moMPAGrid.fMPAValues, iArea)
                                 End If
                                 chrtSeries.ColumnLabel = sColumnLabel & " (* 1000)"
                                 dgvChart.Rows(iColumnCounter - 1).HeaderCell.Value = sColumnLabel & " (* 1000)"
                             Case modDeclare.C
                                 If sCurrentArea = modDeclare.AREA_TOTAL Then
-                                    dValue(iStockIdx - 1) = modMatrixMath.fAddMatrix(moBioEcos(iStockIdx - 1).fStockFleets(iCurrentStockIdx, iCurrentFleetIdx).fC)
+                                    dValue(iYear - 1) = modMatrixMath.fAddMatrix(moBioEcos(iYear - 1).fStockFleets(iCurrentStockIdx, iCurrentFleetIdx).fC)
                                 Else
-                                    dValue(iStockIdx - 1) = modMatrixMath.fAddMatrixForCalculableValue(moBioEcos(iStockIdx - 1).fStockFleets(iCurrentStockIdx, iCurrentFleetIdx).fC, moMPAGrid.fMPAValues, iArea)
+                                    dValue(iYear - 1) = modMatrixMath.fAddMatrixForCalculableValue(moBioEcos(iYear - 1).fStockFleets(iCurrentStockIdx, iCurrentFleetIdx).fC, moMPAGrid.fMPAValues, iArea)
                                 End If
                             Case modDeclare.Y1
                                 If sCurrentArea = modDeclare.AREA_TOTAL Then
-                                    dValue(iStockIdx - 1) = modMatrixMath.fAddMatrix(moBioEcos(iStockIdx - 1).fStockFleets(iCurrentStockIdx, iCurrentFleetIdx).fY1)
+                                    dValue(iYear - 1) = modMatrixMath.fAddMatrix(moBioEcos(iYear - 1).fStockFleets(iCurrentStockIdx, iCurrentFleetIdx).fY1)
                                 Else
-                                    dValue(iStockIdx - 1) = modMatrixMath.fAddMatrixForCalculableValue(moBioEcos(iStockIdx - 1).fStockFleets(iCurrentStockIdx, iCurrentFleetIdx).fY1, moMPAGrid.fMPAValues, iArea)
+                                    dValue(iYear - 1) = modMatrixMath.fAddMatrixForCalculableValue(moBioEcos(iYear - 1).fStockFleets(iCurrentStockIdx, iCurrentFleetIdx).fY1, moMPAGrid.fMPAValues, iArea)
                                 End If
                         End Select
-                        chrtSeries.Row = iStockIdx
-                        If Double.IsNaN(dValue(iStockIdx - 1)) Then dValue(iStockIdx - 1) = 0
-                        chrtSeries.Data = CInt(dValue(iStockIdx - 1))
-                        dgvChart.Rows(iColumnCounter - 1).Cells(iStockIdx - 1).Value = Format(dValue(iStockIdx - 1), "#0.####")
+                        chrtSeries.Row = iYear
+                        If Double.IsNaN(dValue(iYear - 1)) Then dValue(iYear - 1) = 0
+                        chrtSeries.Data = CInt(dValue(iYear - 1))
+                        dgvChart.Rows(iColumnCounter - 1).Cells(iYear - 1).Value = Format(dValue(iYear - 1), "#0.####")
                     Next
                 End If
                 iColumnCounter += 1
             Next
-            ' iSerieIdx is reused here as a year counter to label chart rows 0 to iHorizon and
-            ' grid columns "Year 0" onward.
-            For iSerieIdx = 1 To iHorizon + 1
-                chrtSeries.Row = iSerieIdx
-                chrtSeries.RowLabel = (iSerieIdx - 1).ToString
-                dgvChart.Columns(iSerieIdx - 1).HeaderText = "Year " & (iSerieIdx - 1).ToString
+            ' Chart rows are labelled with years 0 to iHorizon, and grid columns "Year 0" onward.
+            For iYear = 1 To iHorizon + 1
+                chrtSeries.Row = iYear
+                chrtSeries.RowLabel = (iYear - 1).ToString
+                dgvChart.Columns(iYear - 1).HeaderText = "Year " & (iYear - 1).ToString
             Next
 
         Catch ex As Exception
