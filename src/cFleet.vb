@@ -124,24 +124,24 @@ Public Class cFleet
 
         Dim indexM As Integer
         Dim indexN As Integer
-        Dim mCurrentEe(,) As Double
-        ReDim mCurrentEe(mnRow - 1, mnCol - 1)
+        Dim newE(,) As Double
+        ReDim newE(mnRow - 1, mnCol - 1)
         ' When Prof is 0, moE becomes the same array as mCurrentE, so writes through fE also
         ' change current effort. Otherwise moE gets a separate copy holding the same values.
         If Prof = 0 Then
-            mCurrentEe = mCurrentE
+            newE = mCurrentE
         Else
             For indexM = 0 To mnRow - 1 'Rows, E-W
                 For indexN = 0 To mnCol - 1 'Columns, N-S
                     If mCurrentE(indexM, indexN) = 0 Then
-                        mCurrentEe(indexM, indexN) = 0
+                        newE(indexM, indexN) = 0
                     Else
-                        mCurrentEe(indexM, indexN) = mCurrentE(indexM, indexN)
+                        newE(indexM, indexN) = mCurrentE(indexM, indexN)
                     End If
                 Next indexN
             Next indexM
         End If
-        moE = mCurrentEe
+        moE = newE
 
     End Sub
 
@@ -405,19 +405,19 @@ Public Class cFleet
                 ' Example: omega 0.7 gives ours 0.7 and theirs 0.3.
                 theirs = 1 - omega
                 ours = omega
-                Dim moRedistribEffort(sizeI, sizeJ) As Double
-                fRedistribution(ours, theirs, E, convertMPATypestoIntegers, moRedistribEffort)
+                Dim redistribEffort(sizeI, sizeJ) As Double
+                fRedistribution(ours, theirs, E, convertMPATypestoIntegers, redistribEffort)
 
-                fRedistributeEffort = moRedistribEffort
+                fRedistributeEffort = redistribEffort
 
             Else
                 theirs = 1 - omega
                 ours = omega
 
-                Dim moRedistribEffort(sizeI, sizeJ) As Double
-                fRedistributionNineTypeCells(ours, theirs, E, convertMPATypestoIntegers, moRedistribEffort)
+                Dim redistribEffort(sizeI, sizeJ) As Double
+                fRedistributionNineTypeCells(ours, theirs, E, convertMPATypestoIntegers, redistribEffort)
 
-                fRedistributeEffort = moRedistribEffort
+                fRedistributeEffort = redistribEffort
 
             End If
         End If
